@@ -108,7 +108,7 @@ Public Class FormGraphRMentori
             MsgBox(ex.Message)
         End Try
     End Sub
-    Private Sub plotKozai()             'Draw
+    Protected Overridable Sub plotKozai()             'Draw
         Dim currnt(4) As Line
         Dim ss As Object = New Line
         Dim ee As Object = New Line
