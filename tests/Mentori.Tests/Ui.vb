@@ -13,17 +13,21 @@ Friend Module Ui
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick,
             Sub()
-                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                    If f.GetType().Name = "MessageBoxForm" Then
-                        If Not handled.Contains(f) Then
-                            handled.Add(f)
-                            seen.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                        End If
-                        f.DialogResult = reply
-                    ElseIf f.Modal AndAlso Not handled.Contains(f) Then
+                Dim open As List(Of Form) = Application.OpenForms.Cast(Of Form)().ToList()
+                Dim boxes As List(Of Form) = open.Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                For Each f As Form In boxes
+                    If Not handled.Contains(f) Then
+                        handled.Add(f)
+                        seen.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                    End If
+                    f.DialogResult = reply
+                Next
+                If boxes.Count > 0 Then Return
+                For Each f As Form In open
+                    If f.Modal AndAlso f.Visible AndAlso Not handled.Contains(f) Then
                         handled.Add(f)
                         If onDialog IsNot Nothing Then onDialog(f)
-                        If f.Visible Then f.Close()
+                        f.Close()
                     End If
                 Next
             End Sub
