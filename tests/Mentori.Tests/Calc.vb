@@ -55,3 +55,33 @@ Friend Module Calc
         Return IO.File.ReadAllLines(Path.Combine(dir, file))
     End Function
 End Module
+
+''' <summary>START through a calculator, and what it wrote.</summary>
+Friend Module Written
+    ''' <summary>
+    ''' Runs START on a calculator with good input and these changes, one way or both ways, with
+    ''' or without G92; returns the program and the check program.
+    ''' </summary>
+    Friend Function Start(ByVal name As String, ByVal oneWay As Boolean, ByVal g92 As Boolean, ParamArray changes() As String) As String()()
+        Dim dir As String = NewFolder()
+        Dim f As Form = Open(name, dir)
+        For i As Integer = 0 To changes.Length - 1 Step 2
+            Field(f, changes(i)).Text = changes(i + 1)
+        Next
+        CType(Field(f, If(oneWay, "RdoBtn1way", "RdoBtn2way")), RadioButton).Checked = True
+        CType(Field(f, If(g92, "RdoBtnYes", "RdoBtnNo")), RadioButton).Checked = True
+        Assert.Equal({"完了！"}, Click(CType(Field(f, "btnExe"), Button)))
+        f.Close()
+        Dim written = {Program(dir), Program(dir, "CHECK.NC")}
+        Directory.Delete(dir, True)
+        Return written
+    End Function
+
+    ''' <summary>Asserts that the lines of run stand one after another somewhere in program.</summary>
+    Friend Sub Holds(ByVal program() As String, ParamArray run() As String)
+        For i As Integer = 0 To program.Length - run.Length
+            If program.Skip(i).Take(run.Length).SequenceEqual(run) Then Return
+        Next
+        Assert.Fail(String.Join(" ", run) & vbLf & "is not in" & vbLf & String.Join(" ", program))
+    End Sub
+End Module
