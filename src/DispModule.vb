@@ -94,8 +94,15 @@ Module DispModule
                                 Extend(d(3 * i + 1), d(3 * i + 2), d(3 * i + 3))
                             Next
                         Case 1014, -9988
-                            Extend(d(0) - d(3), d(1) - d(3), d(2) - d(3))
-                            Extend(d(0) + d(3), d(1) + d(3), d(2) + d(3))
+                            ' The circle's plane, as dspArc takes it: 1 XY, 2 XZ, 3 YZ.
+                            Dim a As Integer = If(d(4) = 3, 1, 0)
+                            Dim b As Integer = If(d(4) = 1, 1, 2)
+                            Dim lo() As Double = {d(0), d(1), d(2)}
+                            Dim hi() As Double = {d(0), d(1), d(2)}
+                            lo(a) -= d(3) : lo(b) -= d(3)
+                            hi(a) += d(3) : hi(b) += d(3)
+                            Extend(lo(0), lo(1), lo(2))
+                            Extend(hi(0), hi(1), hi(2))
                     End Select
                     rec = sr.ReadLine()
                 End While

@@ -146,6 +146,42 @@ Public Class CalculatorTests
         Assert.True(Mentori.DispModule.FeedTime > 0 And Mentori.DispModule.RapidTime > 0)
     End Sub
 
+    <Theory, InlineData("FormRadius"), InlineData("FormBall"), InlineData("FormRBall"), InlineData("FormRBallL")>
+    Public Sub AngleAndDepthDeriveEachOtherFromTheLength(name As String)
+        Dim f As Form = Open(name, dir)
+        Dim leave = Function(c As String) Answered(Sub() GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Field(f, c), {EventArgs.Empty}))
+        Field(f, "txtAngle").Text = "30"
+        Assert.Empty(leave("txtAngle"))
+        Assert.Equal("2.88675", Field(f, "txtDepth").Text)
+        Field(f, "txtDepth").Text = "5"
+        Assert.Empty(leave("txtDepth"))
+        Assert.Equal("45.00000", Field(f, "txtAngle").Text)
+        Field(f, "txtCLen").Text = ""
+        Field(f, "txtAngle").Text = "30"
+        Assert.Equal({"面長さを基準にしています。先に面長さを入力して下さい。"}, leave("txtAngle"))
+        Assert.Equal("5", Field(f, "txtDepth").Text)
+        f.Close()
+    End Sub
+
+    <Theory>
+    <InlineData("FormBall", "FormRadius"), InlineData("FormRBall", "FormRadius"), InlineData("FormRBallL", "FormRadius")>
+    <InlineData("FormCmenBall", "FormCmenRadius"), InlineData("FormRCmenBall", "FormCmenRadius"), InlineData("FormRCmenBallL", "FormCmenRadius")>
+    Public Sub ReadDataTakesTheChamferFromTheRadiusCalculatorsFile(name As String, source As String)
+        Dim chamfer = {"txtZrapid", "txtCLen", "txtYstart", "txtYend"}.Concat(If(source = "FormRadius", {"txtAngle", "txtDepth"}, {})).ToList()
+        Dim s As Form = Open(source, dir)
+        Dim values = {"40", "6", "10", "90", "30", "3.46410"}
+        For i As Integer = 0 To chamfer.Count - 1
+            Field(s, chamfer(i)).Text = values(i)
+        Next
+        s.Close()
+        Dim f As Form = Open(name, dir)
+        Assert.Empty(Click(Button(f, "btnRead")))
+        Dim read = chamfer.Select(Function(c) Field(f, c).Text).ToList()
+        f.Close()
+        File.Delete(Path.Combine(Application.StartupPath, IniName(source)))
+        Assert.Equal(values.Take(chamfer.Count), read)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Directory.Delete(dir, True)
     End Sub
