@@ -2,8 +2,12 @@
 Friend Module Calc
     Friend ReadOnly Names() As String = {"FormRadius", "FormCmenRadius", "FormBall", "FormCmenBall", "FormRBall", "FormRBallL", "FormRCmenBall", "FormRCmenBallL"}
 
-    ''' <summary>A calculator, shown, with good input and its programs going to dir.</summary>
+    ''' <summary>
+    ''' A calculator, shown from its designer's state (its kept fields forgotten), with good input
+    ''' and its programs going to dir.
+    ''' </summary>
     Friend Function Open(ByVal name As String, ByVal dir As String) As Form
+        File.Delete(Path.Combine(Application.StartupPath, IniName(name)))
         Dim f As Form = CType(Activator.CreateInstance(GetType(Mentori.FormMain).Assembly.GetType("Mentori." & name)), Form)
         f.Show()
         For Each kv In GoodInput(name)
