@@ -116,8 +116,8 @@ Module DispModule
             Dim x As Double = If((i And 1) = 0, Wmin(1), Wmax(1))
             Dim y As Double = If((i And 2) = 0, Wmin(2), Wmax(2))
             Dim z As Double = If((i And 4) = 0, Wmin(3), Wmax(3))
-            Dim u As Double = Rm(1, 1) * x + Rm(1, 2) * y + Rm(1, 3) * z
-            Dim v As Double = Rm(2, 1) * x + Rm(2, 2) * y + Rm(2, 3) * z
+            Dim u, v As Double
+            Project(x, y, z, u, v)
             area(1) = Math.Min(area(1), u)
             area(2) = Math.Max(area(2), u)
             area(3) = Math.Min(area(3), v)
@@ -140,9 +140,15 @@ Module DispModule
         yp = height / 2.0 + Scal * (Area1(3) + Area1(4)) / 2.0
     End Sub
 
+    ' A point under the view rotation: u across, v up, in mm.
+    Private Sub Project(ByVal x As Double, ByVal y As Double, ByVal z As Double, ByRef u As Double, ByRef v As Double)
+        u = Rm(1, 1) * x + Rm(1, 2) * y + Rm(1, 3) * z
+        v = Rm(2, 1) * x + Rm(2, 2) * y + Rm(2, 3) * z
+    End Sub
+
     Private Function ToPixel(ByVal x As Double, ByVal y As Double, ByVal z As Double) As PointF
-        Dim u As Double = Rm(1, 1) * x + Rm(1, 2) * y + Rm(1, 3) * z
-        Dim v As Double = Rm(2, 1) * x + Rm(2, 2) * y + Rm(2, 3) * z
+        Dim u, v As Double
+        Project(x, y, z, u, v)
         Return New PointF(CSng(xp + u * Scal), CSng(yp - v * Scal))
     End Function
 

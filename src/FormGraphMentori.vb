@@ -6,7 +6,6 @@ Public Class FormGraphMentori
     Inherits FormGraphRMentori
 
     Protected Overrides Sub plotKozai()
-        Dim currnt(4) As Line
         Dim carPol(4) As Pnt3D
         Dim i As Integer
         Dim ss As New Line(-LengX, StartY, 0, StartY)
@@ -30,12 +29,6 @@ Public Class FormGraphMentori
         GoLinL(ee, 0, -LengZ)
         GoLinP(ee.SP, 0, ss.SP, 0)
 
-        myPen.Color = Color.White
-        Kozai.Get4Line(currnt)
-        GoLinL(currnt(1), 0, 0)
-        GoLinL(currnt(3), 0, 0)
-        GoLinL(currnt(4), 0, 0)
-        GoLinP(currnt(1).EP, 0, currnt(1).EP, -LengZ - 20)
-        GoLinP(currnt(3).SP, 0, currnt(3).SP, -LengZ - 20)
+        plotBox()
     End Sub
 End Class

@@ -109,7 +109,6 @@ Public Class FormGraphRMentori
         End Try
     End Sub
     Protected Overridable Sub plotKozai()             'Draw
-        Dim currnt(4) As Line
         Dim ss As Object = New Line
         Dim ee As Object = New Line
         Dim arrx(3) As Double
@@ -121,7 +120,6 @@ Public Class FormGraphRMentori
         myPen.Color = Color.Magenta
         myPen.Width = 2
         For i = 1 To 4
-            currnt(i) = New Line()
             carPol(i) = New Pnt3D()
         Next
         '
@@ -224,6 +222,12 @@ Public Class FormGraphRMentori
         ' myPenC is set back to yellow, width 1, for the drawing that follows.
         myPenC = New Pen(Color.Yellow, 1)
 
+        plotBox()
+    End Sub
+    ' The workpiece's outline in white: its top sides but the one at the chamfer, and its two
+    ' side lines there.
+    Protected Sub plotBox()
+        Dim currnt(4) As Line
         'Initialization
         myPen.color = Color.White
 

@@ -8,7 +8,6 @@ Public Class FormGraphRMentoriL
     Inherits FormGraphRMentori
 
     Protected Overrides Sub plotKozai()
-        Dim currnt(4) As Line
         Dim carPol(4) As Pnt3D
         Dim carInf(5) As Double
         Dim arrx(3), arry(3) As Double
@@ -91,12 +90,6 @@ Public Class FormGraphRMentoriL
         dspCir(carInf)
         myPenC = New Pen(Color.Yellow, 1)
 
-        myPen.Color = Color.White
-        Kozai.Get4Line(currnt)
-        GoLinL(currnt(1), 0, 0)
-        GoLinL(currnt(3), 0, 0)
-        GoLinL(currnt(4), 0, 0)
-        GoLinP(currnt(1).EP, 0, currnt(1).EP, -LengZ - 20)
-        GoLinP(currnt(3).SP, 0, currnt(3).SP, -LengZ - 20)
+        plotBox()
     End Sub
 End Class
