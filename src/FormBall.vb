@@ -5,8 +5,8 @@ Public Class FormBall
 #End Region
 #Region "Analysis"
     Private Function analysis() As Boolean
-        ' Every box must be filled before conversion. CDbl and CInt on non-numeric text still
-        ' throw, and only callers with a Try show that as a message.
+        ' Every box must be filled before conversion. Non-numeric text makes CDbl or CInt throw,
+        ' and the Catch below shows that as a message.
         If txtDia.Text = "" Or txtNokosi.Text = "" Or txtCLen.Text = "" Or txtAngle.Text = "" _
              Or txtDepth.Text = "" Or txtZrapid.Text = "" Or txtFeed.Text = "" Or txtSpeed.Text = "" _
             Or txtYstart.Text = "" Or txtYend.Text = "" Or txtZkirikomi.Text = "" Or txtDir.Text = "" _
@@ -18,133 +18,138 @@ Public Class FormBall
             End If
             Return False
         End If
-        AngD = CDbl(txtAngle.Text)
-        ' The angle is limited to between 0 and 90 exclusive. TanG divides CzR and CzX, so 0 is
-        ' excluded, and 90 would make the tangent unbounded.
-        If AngD <= 0 Or AngD >= 90 Then
-            If English = True Then
-                MsgBox("Input Angle while 0 < Angle < 90 degrees.", , "Error!")
-            Else
-                MsgBox("角度は０＜角度＜９０度　の範囲で入力して下さい。", , "エラー！")
+        Try
+            AngD = CDbl(txtAngle.Text)
+            ' The angle is limited to between 0 and 90 exclusive. TanG divides CzR and CzX, so 0 is
+            ' excluded, and 90 would make the tangent unbounded.
+            If AngD <= 0 Or AngD >= 90 Then
+                If English = True Then
+                    MsgBox("Input Angle while 0 < Angle < 90 degrees.", , "Error!")
+                Else
+                    MsgBox("角度は０＜角度＜９０度　の範囲で入力して下さい。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
 
-        CutterD = CDbl(txtDia.Text)
-        If CutterD <= 0 Then
-            If English = True Then
-                MsgBox("Cutter Diameter is 0 or Minus Value.", , "Error!")
-            Else
-                MsgBox("工具径が入っていないか、マイナスの値が入っています。", , "エラー！")
+            CutterD = CDbl(txtDia.Text)
+            If CutterD <= 0 Then
+                If English = True Then
+                    MsgBox("Cutter Diameter is 0 or Minus Value.", , "Error!")
+                Else
+                    MsgBox("工具径が入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
-        CutR2 = CutterD / 2.0
-        NokosiRyo = CDbl(txtNokosi.Text)
-        If NokosiRyo < 0 Then
-            If English = True Then
-                MsgBox("Remainder is Minus Value. Input Plus Value.", , "Error!")
-            Else
-                MsgBox("残し量に、マイナスの値が入っています。", , "エラー！")
+            CutR2 = CutterD / 2.0
+            NokosiRyo = CDbl(txtNokosi.Text)
+            If NokosiRyo < 0 Then
+                If English = True Then
+                    MsgBox("Remainder is Minus Value. Input Plus Value.", , "Error!")
+                Else
+                    MsgBox("残し量に、マイナスの値が入っています。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
 
-        LengX = CDbl(txtCLen.Text)
-        If LengX <= 0 Then
-            If English = True Then
-                MsgBox("C Length is 0 or Minus Value.", , "Error!")
-            Else
-                MsgBox("Ｃ面長さが入っていないか、マイナスの値が入っています。", , "エラー！")
+            LengX = CDbl(txtCLen.Text)
+            If LengX <= 0 Then
+                If English = True Then
+                    MsgBox("C Length is 0 or Minus Value.", , "Error!")
+                Else
+                    MsgBox("Ｃ面長さが入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
-        LengZ = CDbl(txtDepth.Text)
-        If LengZ <= 0 Then
-            If English = True Then
-                MsgBox("Depth is 0 or Minus Value.", , "Error!")
-            Else
-                MsgBox("深さが入っていないか、マイナスの値が入っています。", , "エラー！")
+            LengZ = CDbl(txtDepth.Text)
+            If LengZ <= 0 Then
+                If English = True Then
+                    MsgBox("Depth is 0 or Minus Value.", , "Error!")
+                Else
+                    MsgBox("深さが入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
 
-        RapidZ = CDbl(txtZrapid.Text)
-        If RapidZ <= 0 Then
-            If English = True Then
-                MsgBox("Rapid Move Z Height is 0 or Minus Value.", , "Error!")
-            Else
-                MsgBox("早送り高さ＞０ で入力してください。", , "エラー！")
+            RapidZ = CDbl(txtZrapid.Text)
+            If RapidZ <= 0 Then
+                If English = True Then
+                    MsgBox("Rapid Move Z Height is 0 or Minus Value.", , "Error!")
+                Else
+                    MsgBox("早送り高さ＞０ で入力してください。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
 
-        ' CInt rounds, so a feed or speed of 0.4 becomes 0 and is rejected below.
-        Feed = CInt(txtFeed.Text)
-        Speed = CInt(txtSpeed.Text)
-        If Feed <= 0 Or Speed <= 0 Then
-            If English = True Then
-                MsgBox("Feed Rate or Spindle Speed is Zero, or Minus Value.", , "Error!")
-            Else
-                MsgBox("送り速度、または回転数が、０かマイナスです。", , "エラー！")
+            ' CInt rounds, so a feed or speed of 0.4 becomes 0 and is rejected below.
+            Feed = CInt(txtFeed.Text)
+            Speed = CInt(txtSpeed.Text)
+            If Feed <= 0 Or Speed <= 0 Then
+                If English = True Then
+                    MsgBox("Feed Rate or Spindle Speed is Zero, or Minus Value.", , "Error!")
+                Else
+                    MsgBox("送り速度、または回転数が、０かマイナスです。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
-        StartY = CDbl(txtYstart.Text)
-        EndY = CDbl(txtYend.Text)
+            StartY = CDbl(txtYstart.Text)
+            EndY = CDbl(txtYend.Text)
 
-        Zkirikomi = CDbl(txtZkirikomi.Text)
-        If Zkirikomi <= 0 Then
-            If English = True Then
-                MsgBox("Z Down Value is 0 or Minus Value.", , "Error!")
-            Else
-                MsgBox("Ｚ切り込み量が入っていないか、マイナスの値が入っています。", , "エラー！")
+            Zkirikomi = CDbl(txtZkirikomi.Text)
+            If Zkirikomi <= 0 Then
+                If English = True Then
+                    MsgBox("Z Down Value is 0 or Minus Value.", , "Error!")
+                Else
+                    MsgBox("Ｚ切り込み量が入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
-        If RdoBtn1way.Checked Then
-            way = 1
-        Else
-            way = 2
-        End If
-        If RdoBtnYes.Checked Then
-            G92 = 1
-        Else
-            G92 = 0
-        End If
-
-        ' Both paths are always built with a backslash, so txtDir must not end with one or the
-        ' path gets a doubled separator.
-        FilePath = txtDir.Text & "\" & txtFile.Text
-        FilePath2 = txtDir.Text & "\" & txtFile2.Text
-
-        '工具データ初期化
-        AngR = AngD * Math.PI / 180.0
-        TanG = Math.Tan(AngR)
-        SinG = Math.Sin(AngR)
-        CosG = Math.Cos(AngR)
-
-        ' Length is the reference value: the angle and depth boxes recompute each other from it on
-        ' focus loss, so editing the length afterwards leaves tan(angle)*length and depth apart.
-        ' Example: length 5 at 45 degrees needs a depth of 5.00000; a gap over 0.01 is rejected.
-        If Math.Abs(TanG * LengX - LengZ) > 0.01 Then
-            If English = True Then
-                MsgBox("Relation of Length,Angle,Depth is broken. Because Length is changed last." & ControlChars.CrLf & "Input Angle or Depth Once more.", , "Error!")
+            If RdoBtn1way.Checked Then
+                way = 1
             Else
-                MsgBox("長さ、角度、深さの関係が壊れています。後から、基準となる長さを変更しました。" & ControlChars.CrLf & "角度または深さを入れ直して下さい。", , "エラー！")
+                way = 2
             End If
-            Return False
-        End If
-        If Zkirikomi > LengZ Then
-            If English = True Then
-                MsgBox("Z Down Value is greater than Depth.", , "Error!")
+            If RdoBtnYes.Checked Then
+                G92 = 1
             Else
-                MsgBox("Ｚ切り込み量が深さより大きいです。", , "エラー！")
+                G92 = 0
             End If
+
+            ' Both paths are always built with a backslash, so txtDir must not end with one or the
+            ' path gets a doubled separator.
+            FilePath = txtDir.Text & "\" & txtFile.Text
+            FilePath2 = txtDir.Text & "\" & txtFile2.Text
+
+            '工具データ初期化
+            AngR = AngD * Math.PI / 180.0
+            TanG = Math.Tan(AngR)
+            SinG = Math.Sin(AngR)
+            CosG = Math.Cos(AngR)
+
+            ' Length is the reference value: the angle and depth boxes recompute each other from it on
+            ' focus loss, so editing the length afterwards leaves tan(angle)*length and depth apart.
+            ' Example: length 5 at 45 degrees needs a depth of 5.00000; a gap over 0.01 is rejected.
+            If Math.Abs(TanG * LengX - LengZ) > 0.01 Then
+                If English = True Then
+                    MsgBox("Relation of Length,Angle,Depth is broken. Because Length is changed last." & ControlChars.CrLf & "Input Angle or Depth Once more.", , "Error!")
+                Else
+                    MsgBox("長さ、角度、深さの関係が壊れています。後から、基準となる長さを変更しました。" & ControlChars.CrLf & "角度または深さを入れ直して下さい。", , "エラー！")
+                End If
+                Return False
+            End If
+            If Zkirikomi > LengZ Then
+                If English = True Then
+                    MsgBox("Z Down Value is greater than Depth.", , "Error!")
+                Else
+                    MsgBox("Ｚ切り込み量が深さより大きいです。", , "エラー！")
+                End If
+                Return False
+            End If
+            Kozai = New Box(-LengX - 20, StartY, 0, EndY)
+            Return True
+        Catch ex As Exception
+            MsgBox(ex.Message)
             Return False
-        End If
-        Kozai = New Box(-LengX - 20, StartY, 0, EndY)
-        Return True
+        End Try
     End Function
 #End Region
 #Region "Btn Execution NC"
@@ -521,75 +526,83 @@ Public Class FormBall
 #End Region
 #Region "Keisan ANgle &Depth"
     Private Sub txtAngle_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAngle.LostFocus
-        If txtAngle.Text = "" Then Exit Sub
-        If txtCLen.Text = "" Then
-            If English = True Then
-                MessageBox.Show("First Input Length.", "Confirmation")
-            Else
-                MessageBox.Show("面長さを基準にしています。先に面長さを入力して下さい。", "確認")
+        Try
+            If txtAngle.Text = "" Then Exit Sub
+            If txtCLen.Text = "" Then
+                If English = True Then
+                    MessageBox.Show("First Input Length.", "Confirmation")
+                Else
+                    MessageBox.Show("面長さを基準にしています。先に面長さを入力して下さい。", "確認")
+                End If
+                Exit Sub
             End If
-            Exit Sub
-        End If
-        LengX = CDbl(txtCLen.Text)
-        If LengX <= 0 Then
-            If English = True Then
-                MsgBox("Length is 0 or Minus Value.", , "Error!")
-            Else
-                MsgBox("面長さが入っていないか、マイナスの値が入っています。", , "エラー！")
+            LengX = CDbl(txtCLen.Text)
+            If LengX <= 0 Then
+                If English = True Then
+                    MsgBox("Length is 0 or Minus Value.", , "Error!")
+                Else
+                    MsgBox("面長さが入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
+                Exit Sub
             End If
-            Exit Sub
-        End If
-        AngD = CDbl(txtAngle.Text)
-        If AngD <= 0 Or AngD >= 90 Then
-            If English = True Then
-                MsgBox("Input Angle while 0 < Angle < 90 degrees.", , "Error!")
-            Else
-                MsgBox("角度は０＜角度＜９０度　の範囲で入力して下さい。", , "エラー！")
+            AngD = CDbl(txtAngle.Text)
+            If AngD <= 0 Or AngD >= 90 Then
+                If English = True Then
+                    MsgBox("Input Angle while 0 < Angle < 90 degrees.", , "Error!")
+                Else
+                    MsgBox("角度は０＜角度＜９０度　の範囲で入力して下さい。", , "エラー！")
+                End If
+                Exit Sub
             End If
-            Exit Sub
-        End If
 
-        AngR = AngD * Math.PI / 180.0
+            AngR = AngD * Math.PI / 180.0
 
-        ' The depth is derived from length and angle and written back with five decimals. Example:
-        ' length 5 at 30 degrees gives 2.88675.
-        LengZ = Math.Tan(AngR) * LengX
-        '値を戻す
-        txtDepth.Text = Format(LengZ, "0.00000")
+            ' The depth is derived from length and angle and written back with five decimals. Example:
+            ' length 5 at 30 degrees gives 2.88675.
+            LengZ = Math.Tan(AngR) * LengX
+            '値を戻す
+            txtDepth.Text = Format(LengZ, "0.00000")
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
     Private Sub txtDepth_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDepth.LostFocus
-        If txtDepth.Text = "" Then Exit Sub
-        If txtCLen.Text = "" Then
-            If English = True Then
-                MessageBox.Show("First Input Length.", "Confirmation")
-            Else
-                MessageBox.Show("面長さを基準にしています。先に面長さを入力して下さい。", "確認")
+        Try
+            If txtDepth.Text = "" Then Exit Sub
+            If txtCLen.Text = "" Then
+                If English = True Then
+                    MessageBox.Show("First Input Length.", "Confirmation")
+                Else
+                    MessageBox.Show("面長さを基準にしています。先に面長さを入力して下さい。", "確認")
+                End If
+                Exit Sub
             End If
-            Exit Sub
-        End If
-        LengX = CDbl(txtCLen.Text)
-        If LengX <= 0 Then
-            If English = True Then
-                MsgBox("Length is 0 or Minus Value.", , "Error!")
-            Else
-                MsgBox("面長さが入っていないか、マイナスの値が入っています。", , "エラー！")
+            LengX = CDbl(txtCLen.Text)
+            If LengX <= 0 Then
+                If English = True Then
+                    MsgBox("Length is 0 or Minus Value.", , "Error!")
+                Else
+                    MsgBox("面長さが入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
+                Exit Sub
             End If
-            Exit Sub
-        End If
-        LengZ = CDbl(txtDepth.Text)
-        If LengZ <= 0 Then
-            If English = True Then
-                MsgBox("Depth is 0 or Minus Value.", , "Error!")
-            Else
-                MsgBox("深さが入っていないか、マイナスの値が入っています。", , "エラー！")
+            LengZ = CDbl(txtDepth.Text)
+            If LengZ <= 0 Then
+                If English = True Then
+                    MsgBox("Depth is 0 or Minus Value.", , "Error!")
+                Else
+                    MsgBox("深さが入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
+                Exit Sub
             End If
-            Exit Sub
-        End If
-        ' Atan2 with both values positive yields 0 to 90 degrees. Example: length 5, depth 5 gives
-        ' 45.00000.
-        AngR = Math.Atan2(LengZ, LengX)
-        AngD = AngR * 180.0 / Math.PI '角度
-        txtAngle.Text = Format(AngD, "0.00000")
+            ' Atan2 with both values positive yields 0 to 90 degrees. Example: length 5, depth 5 gives
+            ' 45.00000.
+            AngR = Math.Atan2(LengZ, LengX)
+            AngD = AngR * 180.0 / Math.PI '角度
+            txtAngle.Text = Format(AngD, "0.00000")
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 #End Region
 #Region " Btn EditC"

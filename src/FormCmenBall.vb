@@ -257,114 +257,119 @@ Public Class FormCmenBall
             Exit Function
         End If
 
-        'データを変換する
-        AngD = 45           '取り付け角度
-        CutterD = CDbl(txtDia.Text)               '工具径を記録
-        If CutterD <= 0 Then
-            If English Then
-                MsgBox("Cutter Diameter is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("工具径が入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+        Try
+            'データを変換する
+            AngD = 45           '取り付け角度
+            CutterD = CDbl(txtDia.Text)               '工具径を記録
+            If CutterD <= 0 Then
+                If English Then
+                    MsgBox("Cutter Diameter is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("工具径が入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                analysis = False
+                Exit Function
             End If
-            analysis = False
-            Exit Function
-        End If
-        CutR2 = CutterD / 2             '工具径の半径を記録
-        NokosiRyo = CDbl(txtNokosi.Text)          '残し量を記録
-        If NokosiRyo < 0 Then
-            If English Then
-                MsgBox("Remainder is Minus Value. Input Plus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("残し量に、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+            CutR2 = CutterD / 2             '工具径の半径を記録
+            NokosiRyo = CDbl(txtNokosi.Text)          '残し量を記録
+            If NokosiRyo < 0 Then
+                If English Then
+                    MsgBox("Remainder is Minus Value. Input Plus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("残し量に、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                analysis = False
+                Exit Function
             End If
-            analysis = False
-            Exit Function
-        End If
 
-        LengX = CDbl(txtCLen.Text)              'Ｃ面長さを記録
-        LengZ = LengX
-        If LengX <= 0 Then
-            If English Then
-                MsgBox("C Length is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("Ｃ面長さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+            LengX = CDbl(txtCLen.Text)              'Ｃ面長さを記録
+            LengZ = LengX
+            If LengX <= 0 Then
+                If English Then
+                    MsgBox("C Length is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("Ｃ面長さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                analysis = False
+                Exit Function
             End If
-            analysis = False
-            Exit Function
-        End If
 
-        RapidZ = CDbl(txtZrapid.Text)           '早送り高さを記録
-        If RapidZ <= 0 Then
-            If English Then
-                MsgBox("Rapid Move Z Height is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("早送り高さ＞０ で入力してください。", MsgBoxStyle.OkOnly, "エラー！")
+            RapidZ = CDbl(txtZrapid.Text)           '早送り高さを記録
+            If RapidZ <= 0 Then
+                If English Then
+                    MsgBox("Rapid Move Z Height is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("早送り高さ＞０ で入力してください。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                analysis = False
+                Exit Function
             End If
-            analysis = False
-            Exit Function
-        End If
 
-        ' CInt rounds feed and speed to whole numbers. A non-numeric entry in any box throws, and
-        ' in btnExe that ends in the catch message.
-        Feed = CInt(txtFeed.Text)               '送り速度を記録
-        Speed = CInt(txtSpeed.Text)             '主軸回転数を記録
-        If Feed <= 0 Or Speed <= 0 Then
-            If English Then
-                MsgBox("Feed Rate or Spindle Speed is Zero, or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("送り速度、または回転数が、０かマイナスです。", MsgBoxStyle.OkOnly, "エラー！")
+            ' CInt rounds feed and speed to whole numbers. A non-numeric entry in any box throws, and
+            ' that ends in the catch message below.
+            Feed = CInt(txtFeed.Text)               '送り速度を記録
+            Speed = CInt(txtSpeed.Text)             '主軸回転数を記録
+            If Feed <= 0 Or Speed <= 0 Then
+                If English Then
+                    MsgBox("Feed Rate or Spindle Speed is Zero, or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("送り速度、または回転数が、０かマイナスです。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                analysis = False
+                Exit Function
             End If
-            analysis = False
-            Exit Function
-        End If
 
-        StartY = CDbl(txtYstart.Text)           '開始座標を記録
-        EndY = CDbl(txtYend.Text)               '終了座標を記録
-        Zkirikomi = CDbl(txtZkirikomi.Text)     '一回当たりのＺ軸切り込み量を記録
+            StartY = CDbl(txtYstart.Text)           '開始座標を記録
+            EndY = CDbl(txtYend.Text)               '終了座標を記録
+            Zkirikomi = CDbl(txtZkirikomi.Text)     '一回当たりのＺ軸切り込み量を記録
 
-        If Zkirikomi <= 0 Then
-            If English Then
-                MsgBox("Z Down Value is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("Ｚ切り込み量が入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+            If Zkirikomi <= 0 Then
+                If English Then
+                    MsgBox("Z Down Value is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("Ｚ切り込み量が入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                analysis = False
+                Exit Function
+            ElseIf Zkirikomi > LengZ Then
+                If English Then
+                    MsgBox("Z Down Value is greater than C Length.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("Ｚ切り込み量がＣ面長さより大きいです。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                analysis = False
+                Exit Function
             End If
-            analysis = False
-            Exit Function
-        ElseIf Zkirikomi > LengZ Then
-            If English Then
-                MsgBox("Z Down Value is greater than C Length.", MsgBoxStyle.OkOnly, "Error!")
+
+            '加工方法
+            If RdoBtn1way.Checked = True Then
+                way = 1
             Else
-                MsgBox("Ｚ切り込み量がＣ面長さより大きいです。", MsgBoxStyle.OkOnly, "エラー！")
+                way = 2
             End If
+            'G92の有無を記録
+            If RdoBtnYes.Checked = True Then
+                G92 = 1     'G92使用ありの場合
+            Else
+                G92 = 0     'G92使用無の場合
+            End If
+
+            FilePath = txtDir.Text & "\" & txtFile.Text '開くファイル名
+            FilePath2 = txtDir.Text & "\" & txtFile2.Text '開くファイル名
+
+            '角度の変換
+            AngR = AngD * Math.PI / 180
+            TanG = Math.Tan(AngR)
+            SinG = Math.Sin(AngR)
+            CosG = Math.Cos(AngR)
+
+            Kozai = New Box(-LengX - 20, StartY, 0, EndY)
+
+            analysis = True   '未入力項目がないので正常終了
+        Catch ex As Exception
+            MsgBox(ex.Message)
             analysis = False
-            Exit Function
-        End If
-
-        '加工方法
-        If RdoBtn1way.Checked = True Then
-            way = 1
-        Else
-            way = 2
-        End If
-        'G92の有無を記録
-        If RdoBtnYes.Checked = True Then
-            G92 = 1     'G92使用ありの場合
-        Else
-            G92 = 0     'G92使用無の場合
-        End If
-
-        FilePath = txtDir.Text & "\" & txtFile.Text '開くファイル名
-        FilePath2 = txtDir.Text & "\" & txtFile2.Text '開くファイル名
-
-        '角度の変換
-        AngR = AngD * Math.PI / 180
-        TanG = Math.Tan(AngR)
-        SinG = Math.Sin(AngR)
-        CosG = Math.Cos(AngR)
-
-        Kozai = New Box(-LengX - 20, StartY, 0, EndY)
-
-        analysis = True   '未入力項目がないので正常終了
+        End Try
 
     End Function
     '-------------------------------------------------

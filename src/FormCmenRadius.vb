@@ -22,127 +22,132 @@ Public Class FormCmenRadius
             End If
             Return False
         End If
-        ' The chamfer angle is fixed at 45 degrees here and is not an input.
-        AngD = 45
-        ' CDbl throws on text that is not a number, and this function does not catch it.
-        CutterD = CDbl(txtDia.Text)
-        If CutterD <= 0 Then
-            If English Then
-                MsgBox("Cutter Diameter is 0 or Minus Value.", , "Error!")
-            Else
-                MsgBox("工具径が入っていないか、マイナスの値が入っています。", , "エラー！")
+        Try
+            ' The chamfer angle is fixed at 45 degrees here and is not an input.
+            AngD = 45
+            ' CDbl throws on text that is not a number, and the Catch below reports it.
+            CutterD = CDbl(txtDia.Text)
+            If CutterD <= 0 Then
+                If English Then
+                    MsgBox("Cutter Diameter is 0 or Minus Value.", , "Error!")
+                Else
+                    MsgBox("工具径が入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
-        CutR2 = CutterD / 2
-        NokosiRyo = CDbl(txtNokosi.Text)
-        If NokosiRyo < 0 Then
-            If English Then
-                MsgBox("Remainder is Minus Value. Input Plus Value.", , "Error!")
-            Else
-                MsgBox("残し量に、マイナスの値が入っています。", , "エラー！")
+            CutR2 = CutterD / 2
+            NokosiRyo = CDbl(txtNokosi.Text)
+            If NokosiRyo < 0 Then
+                If English Then
+                    MsgBox("Remainder is Minus Value. Input Plus Value.", , "Error!")
+                Else
+                    MsgBox("残し量に、マイナスの値が入っています。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
-        Corner = CDbl(txtCornerR.Text)
-        If Corner <= 0 Then
-            If English Then
-                MsgBox("Corner R is 0 or Minus Value.", , "Error!")
-            Else
-                MsgBox("コーナーＲが入っていないか、マイナスの値が入っています。", , "エラー！")
+            Corner = CDbl(txtCornerR.Text)
+            If Corner <= 0 Then
+                If English Then
+                    MsgBox("Corner R is 0 or Minus Value.", , "Error!")
+                Else
+                    MsgBox("コーナーＲが入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
 
-        LengX = CDbl(txtCLen.Text)
-        ' At 45 degrees both chamfer legs are equal, so the Z length is the X length. It is used
-        ' below to bound the Z step.
-        LengZ = LengX
-        If LengX <= 0 Then
-            If English Then
-                MsgBox("C Length is 0 or Minus Value.", , "Error!")
-            Else
-                MsgBox("Ｃ面長さが入っていないか、マイナスの値が入っています。", , "エラー！")
+            LengX = CDbl(txtCLen.Text)
+            ' At 45 degrees both chamfer legs are equal, so the Z length is the X length. It is used
+            ' below to bound the Z step.
+            LengZ = LengX
+            If LengX <= 0 Then
+                If English Then
+                    MsgBox("C Length is 0 or Minus Value.", , "Error!")
+                Else
+                    MsgBox("Ｃ面長さが入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
-        RapidXplus = CDbl(txtXNige.Text)
-        If RapidXplus < 0 Then
-            If English Then
-                MsgBox("X Distance from Material is 0 or Minus Value.", , "Error!")
-            Else
-                MsgBox("Ｘ軸逃がし量が入っていないか、マイナス値が入っています。", , "エラー！")
+            RapidXplus = CDbl(txtXNige.Text)
+            If RapidXplus < 0 Then
+                If English Then
+                    MsgBox("X Distance from Material is 0 or Minus Value.", , "Error!")
+                Else
+                    MsgBox("Ｘ軸逃がし量が入っていないか、マイナス値が入っています。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
-        RapidZ = CDbl(txtZrapid.Text)
-        If RapidZ <= 0 Then
-            If English Then
-                MsgBox("Rapid Move Z Height is 0 or Minus Value.", , "Error!")
-            Else
-                MsgBox("早送り高さ＞０ で入力してください。", , "エラー！")
+            RapidZ = CDbl(txtZrapid.Text)
+            If RapidZ <= 0 Then
+                If English Then
+                    MsgBox("Rapid Move Z Height is 0 or Minus Value.", , "Error!")
+                Else
+                    MsgBox("早送り高さ＞０ で入力してください。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
-        ' CInt rounds a decimal feed or speed to a whole number, and F and S are written without
-        ' decimals.
-        Feed = CInt(txtFeed.Text)
-        Speed = CInt(txtSpeed.Text)
-        If Feed <= 0 Or Speed <= 0 Then
-            If English Then
-                MsgBox("Feed Rate or Spindle Speed is Zero, or Minus Value.", , "Error!")
-            Else
-                MsgBox("送り速度、または回転数が、０かマイナスです。", , "エラー！")
+            ' CInt rounds a decimal feed or speed to a whole number, and F and S are written without
+            ' decimals.
+            Feed = CInt(txtFeed.Text)
+            Speed = CInt(txtSpeed.Text)
+            If Feed <= 0 Or Speed <= 0 Then
+                If English Then
+                    MsgBox("Feed Rate or Spindle Speed is Zero, or Minus Value.", , "Error!")
+                Else
+                    MsgBox("送り速度、または回転数が、０かマイナスです。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
 
-        ' Start and end Y are not ordered, so the cut may run in either Y direction.
-        StartY = CDbl(txtYstart.Text)
-        EndY = CDbl(txtYend.Text)
+            ' Start and end Y are not ordered, so the cut may run in either Y direction.
+            StartY = CDbl(txtYstart.Text)
+            EndY = CDbl(txtYend.Text)
 
-        Xkirikomi = CDbl(txtMiniHaba.Text)
-        XMaxkiri = CDbl(txtMaxHaba.Text)
-        ' The standard width must be strictly below the limit width. The pass-count step in btnExe
-        ' relies on this to stay within the limit after adding one pass.
-        If Xkirikomi <= 0 Or Xkirikomi >= XMaxkiri Then
-            If English Then
-                MsgBox("Input  0 < Standard Cutting Width < Limit Cutting Width", , "Error!")
-            Else
-                MsgBox("０＜標準切削幅＜最大切削幅　で入力してください。", , "エラー！")
+            Xkirikomi = CDbl(txtMiniHaba.Text)
+            XMaxkiri = CDbl(txtMaxHaba.Text)
+            ' The standard width must be strictly below the limit width. The pass-count step in btnExe
+            ' relies on this to stay within the limit after adding one pass.
+            If Xkirikomi <= 0 Or Xkirikomi >= XMaxkiri Then
+                If English Then
+                    MsgBox("Input  0 < Standard Cutting Width < Limit Cutting Width", , "Error!")
+                Else
+                    MsgBox("０＜標準切削幅＜最大切削幅　で入力してください。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
-        Zkirikomi = CDbl(txtZkirikomi.Text)
-        If Zkirikomi <= 0 Then
-            If English Then
-                MsgBox("Z Down Value is 0 or Minus Value.", , "Error!")
-            Else
-                MsgBox("Ｚ切り込み量が、０かマイナスです。", , "エラー！")
+            Zkirikomi = CDbl(txtZkirikomi.Text)
+            If Zkirikomi <= 0 Then
+                If English Then
+                    MsgBox("Z Down Value is 0 or Minus Value.", , "Error!")
+                Else
+                    MsgBox("Ｚ切り込み量が、０かマイナスです。", , "エラー！")
+                End If
+                Return False
+            ElseIf Zkirikomi > LengZ Then
+                If English Then
+                    MsgBox("Interval of Surface is greater than C Length.", , "Error!")
+                Else
+                    MsgBox("表面ピッチがＣ面長さより大きいです。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        ElseIf Zkirikomi > LengZ Then
-            If English Then
-                MsgBox("Interval of Surface is greater than C Length.", , "Error!")
-            Else
-                MsgBox("表面ピッチがＣ面長さより大きいです。", , "エラー！")
-            End If
-            Return False
-        End If
-        If RdoBtn1way.Checked Then way = 1 Else way = 2
-        If RdoBtnYes.Checked Then G92 = 1 Else G92 = 0
-        ' At 45 degrees, sin = cos = 0.7071 and tan = 1, so n in btnExe is 1.
-        AngR = AngD * Math.PI / 180
-        TanG = Math.Tan(AngR)
-        SinG = Math.Sin(AngR)
-        CosG = Math.Cos(AngR)
-        ' The file paths are rebuilt here from the current text boxes on every call.
-        FilePath = txtDir.Text & "\" & txtFile.Text
-        FilePath2 = txtDir.Text & "\" & txtFile2.Text
+            If RdoBtn1way.Checked Then way = 1 Else way = 2
+            If RdoBtnYes.Checked Then G92 = 1 Else G92 = 0
+            ' At 45 degrees, sin = cos = 0.7071 and tan = 1, so n in btnExe is 1.
+            AngR = AngD * Math.PI / 180
+            TanG = Math.Tan(AngR)
+            SinG = Math.Sin(AngR)
+            CosG = Math.Cos(AngR)
+            ' The file paths are rebuilt here from the current text boxes on every call.
+            FilePath = txtDir.Text & "\" & txtFile.Text
+            FilePath2 = txtDir.Text & "\" & txtFile2.Text
 
-        ' 仮想空間　キリコミ量○　を　作成 （箱仮想空間）
-        Kozai = New Box(-LengX - 20, StartY, 0, EndY)
-        Return True
+            ' 仮想空間　キリコミ量○　を　作成 （箱仮想空間）
+            Kozai = New Box(-LengX - 20, StartY, 0, EndY)
+            Return True
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return False
+        End Try
     End Function
 #End Region
 

@@ -465,6 +465,7 @@ Public Class FormGraphRMentori
         Dim myControl As Control = CType(sender, Control)
         ' startPoint is recorded for any button, but only the left button starts a drag.
         startPoint = myControl.PointToScreen(New Point(e.X, e.Y))
+        endPoint = New Point(0, 0)
     End Sub
 
 
@@ -498,7 +499,8 @@ Public Class FormGraphRMentori
 
             Me.theRectangle = New Rectangle(0, 0, 0, 0)
             ' A point of (0, 0) means no drag. Both points are reset to it after each zoom, and
-            ' endPoint is only set by MouseMove, so a click without movement stops here.
+            ' endPoint also at each MouseDown; only MouseMove sets it, so a click without movement
+            ' stops here.
             If startPoint.X = 0 And startPoint.Y = 0 Then
                 Exit Sub
             End If

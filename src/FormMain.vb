@@ -110,39 +110,42 @@ Public Class FormMain
         Dim objStream As StreamWriter
         ' This rewrites all six lines of Parameter.ini. The order must match the reads in
         ' FormMain_Load, because the file has no keys and each value is read back by its position.
-        objStream = New StreamWriter(Curdr + "\Parameter.ini")
-        objStream.WriteLine(UseEditor)
+        ' A copy refused at start has read no settings, so it writes none.
+        If bln Then
+            objStream = New StreamWriter(Curdr + "\Parameter.ini")
+            objStream.WriteLine(UseEditor)
 
-        objStream.WriteLine(FastX)
-        objStream.WriteLine(FastY)
-        objStream.WriteLine(FastZ)
+            objStream.WriteLine(FastX)
+            objStream.WriteLine(FastY)
+            objStream.WriteLine(FastZ)
 
-        objStream.WriteLine(G00Hosei)
-        objStream.WriteLine(G01Hosei)
+            objStream.WriteLine(G00Hosei)
+            objStream.WriteLine(G01Hosei)
 
-        objStream.Close()
+            objStream.Close()
+        End If
         ' This closes the single-instance mutex handle opened in FormMain_Load.
         objMutex.Close()
 
 
     End Sub
     Private objMutex As Mutex
+    Private bln As Boolean
 
     '*********************************** ロード **********************************************
     Private Sub FormMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' A named mutex keeps to one running copy; WaitOne(0) does not wait and returns False when
         ' another process already owns the name.
         objMutex = New Mutex(False, "Mentori")
-        Dim bln As Boolean = objMutex.WaitOne(0, False)
+        bln = objMutex.WaitOne(0, False)
         If bln = False Then
             If English = True Then
                 MessageBox.Show("Already Program has started!")
             Else
                 MessageBox.Show("すでにアプリケーションが起動しています。")
             End If
-            ' Close does not leave this handler, so the flag resets and file reads below still run
-            ' for a second copy.
             Me.Close()
+            Exit Sub
         End If
 
         ' All eight calculator flags start cleared, so each calculator can be opened once.

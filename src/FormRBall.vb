@@ -28,165 +28,169 @@ Public Class FormRBall
             Return False
         End If
 
-        ' CDbl and CInt throw on non-numeric text. analysis has no handler of its own. In btnExe
-        ' the exception reaches the Catch there, and in the other callers it leaves the click
-        ' handler.
-        AngD = CDbl(txtAngle.Text)
-        If (AngD <= 0 Or AngD >= 90) Then
-            If English Then
-                MsgBox("Input Angle while 0 < Angle < 90 degrees.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("角度は０＜角度＜９０度　の範囲で入力して下さい。", MsgBoxStyle.OkOnly, "エラー！")
+        Try
+            ' CDbl and CInt throw on non-numeric text, and the Catch below reports it.
+            AngD = CDbl(txtAngle.Text)
+            If (AngD <= 0 Or AngD >= 90) Then
+                If English Then
+                    MsgBox("Input Angle while 0 < Angle < 90 degrees.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("角度は０＜角度＜９０度　の範囲で入力して下さい。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                Return False
             End If
+
+            CutterD = CDbl(txtDia.Text)
+            If (CutterD <= 0) Then
+                If English Then
+                    MsgBox("Cutter Diameter is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("工具径が入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                Return False
+            End If
+            CutR2 = CutterD / 2.0# '' 工具半径
+            NokosiRyo = CDbl(txtNokosi.Text) ''  荒加工後の残し量
+            If NokosiRyo < 0 Then
+                If English Then
+                    MsgBox("Remainder is Minus Value. Input Plus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("残し量に、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                Return False
+            End If
+
+            LengX = CDbl(txtCLen.Text)
+            If LengX <= 0 Then
+                If English Then
+                    MsgBox("C Length is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("Ｃ面長さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                Return False
+            End If
+
+            LengZ = CDbl(txtDepth.Text)
+            If LengZ <= 0 Then
+                If English Then
+                    MsgBox("Depth is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("深さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                ' Exit Function returns the Boolean default False, so this check fails the same way as
+                ' the others.
+                Exit Function
+            End If
+
+            RapidZ = CDbl(txtZrapid.Text)
+            If RapidZ <= 0 Then ''　早送り高さ
+                If English Then
+                    MsgBox("Rapid Move Z Height is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("早送り高さ＞０ で入力してください。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                Return False
+            End If
+
+            ' CInt rounds a fractional feed or speed to a whole number before the positive check and
+            ' before output.
+            Feed = CInt(txtFeed.Text) ''   送り速度
+            Speed = CInt(txtSpeed.Text) ''  回転数
+            If Feed <= 0 Or Speed <= 0 Then
+                If English Then
+                    MsgBox("Feed Rate or Spindle Speed is Zero, or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("送り速度、または回転数が、０かマイナスです。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                Return False
+            End If
+
+            StartY = CDbl(txtYstart.Text) ''　Y軸開始点
+            EndY = CDbl(txtYend.Text) '' Y軸終了点
+
+            Zkirikomi = CDbl(txtZkirikomi.Text) ''  表面ピッチ
+            If Zkirikomi <= 0 Then
+                If English Then
+                    MsgBox("Interval of Surface is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("表面ピッチが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                Return False
+            End If
+
+            UpRad = CDbl(txtRad.Text)
+            If UpRad <= 0 Then
+                If English Then
+                    MsgBox("Surface Radias is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("Ｒ取半径が入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                Return False
+            End If
+
+            If RdoBtn1way.Checked Then
+                way = 1
+            Else
+                way = 2
+            End If
+
+            If RdoBtnYes.Checked Then
+                G92 = 1
+            Else
+                G92 = 0
+            End If
+
+            FilePath = txtDir.Text & "\" & txtFile.Text
+            FilePath2 = txtDir.Text & "\" & txtFile2.Text
+
+            ' AngR holds the chamfer angle only for this check. It is overwritten at the step-angle
+            ' calculation below.
+            AngR = AngD * System.Math.PI / 180.0#
+
+            TanG = System.Math.Tan(AngR)
+            ' Length is the reference value. The depth must equal tan(angle) * length within 0.01.
+            ' With length 5 and angle 30, depth must be 2.88675 +/- 0.01. The LostFocus handlers keep
+            ' this true unless the length is edited afterwards.
+            If (Math.Abs(TanG * LengX - LengZ) > 0.01) Then
+                If English Then
+                    MsgBox("Relation of Length,Angle,Depth is broken. Because Length is changed last." & vbCrLf & "Input Angle or Depth Once more.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("長さ、角度、深さの関係が壊れています。後から、基準となる長さを変更しました。" & vbCrLf & "角度または深さを入れ直して下さい。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                Return False
+            End If
+
+            ' AngR is reused here as the step angle in radians, the surface pitch divided by the round
+            ' radius. With pitch 0.2 and radius 2 it is 0.1 rad.
+            AngR = Zkirikomi / UpRad
+            Dim AngRd As Double = AngD * System.Math.PI / 180.0#
+            Dim Bx As Double
+            Dim Atg As Double = System.Math.Tan(AngRd)
+            sinL = System.Math.Sin(AngRd)
+            cosL = System.Math.Cos(AngRd)
+            ' Ax minus Bx reduces to UpRad * tan(A/2). With R = 2 and A = 45: Ax = 1.4142, Bx =
+            ' 0.5858, so DDx = 0.8284 = 2 * tan(22.5).
+            Dim Ax As Double = UpRad * sinL
+            Bx = UpRad * (1.0# - cosL) / Atg
+            DDx = Ax - Bx
+
+            ' CInt rounds to the nearest whole number of steps. The next line then recomputes the step
+            ' so that Nnx steps span exactly the chamfer angle. For 45 degrees (0.7854 rad) at 0.1 rad
+            ' this gives 7.854, so Nnx = 8 and the step is 0.09817 rad. A pitch longer than the arc
+            ' still takes one step.
+            Nnx = Math.Max(1, CInt(AngRd / AngR))
+            AngR = AngRd / Nnx
+            TanG = System.Math.Tan(AngR)
+            SinG = System.Math.Sin(AngR)
+            CosG = System.Math.Cos(AngR)
+
+            Kozai = New Box(-LengX - 40.0#, StartY, 0.0#, EndY)
+
+            Return True
+        Catch ex As Exception
+            MsgBox(ex.Message)
             Return False
-        End If
-
-        CutterD = CDbl(txtDia.Text)
-        If (CutterD <= 0) Then
-            If English Then
-                MsgBox("Cutter Diameter is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("工具径が入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
-            End If
-            Return False
-        End If
-        CutR2 = CutterD / 2.0# '' 工具半径
-        NokosiRyo = CDbl(txtNokosi.Text) ''  荒加工後の残し量
-        If NokosiRyo < 0 Then
-            If English Then
-                MsgBox("Remainder is Minus Value. Input Plus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("残し量に、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
-            End If
-            Return False
-        End If
-
-        LengX = CDbl(txtCLen.Text)
-        If LengX <= 0 Then
-            If English Then
-                MsgBox("C Length is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("Ｃ面長さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
-            End If
-            Return False
-        End If
-
-        LengZ = CDbl(txtDepth.Text)
-        If LengZ <= 0 Then
-            If English Then
-                MsgBox("Depth is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("深さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
-            End If
-            ' Exit Function returns the Boolean default False, so this check fails the same way as
-            ' the others.
-            Exit Function
-        End If
-
-        RapidZ = CDbl(txtZrapid.Text)
-        If RapidZ <= 0 Then ''　早送り高さ
-            If English Then
-                MsgBox("Rapid Move Z Height is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("早送り高さ＞０ で入力してください。", MsgBoxStyle.OkOnly, "エラー！")
-            End If
-            Return False
-        End If
-
-        ' CInt rounds a fractional feed or speed to a whole number before the positive check and
-        ' before output.
-        Feed = CInt(txtFeed.Text) ''   送り速度
-        Speed = CInt(txtSpeed.Text) ''  回転数
-        If Feed <= 0 Or Speed <= 0 Then
-            If English Then
-                MsgBox("Feed Rate or Spindle Speed is Zero, or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("送り速度、または回転数が、０かマイナスです。", MsgBoxStyle.OkOnly, "エラー！")
-            End If
-            Return False
-        End If
-
-        StartY = CDbl(txtYstart.Text) ''　Y軸開始点
-        EndY = CDbl(txtYend.Text) '' Y軸終了点
-
-        Zkirikomi = CDbl(txtZkirikomi.Text) ''  表面ピッチ
-        If Zkirikomi <= 0 Then
-            If English Then
-                MsgBox("Interval of Surface is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("表面ピッチが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
-            End If
-            Return False
-        End If
-
-        UpRad = CDbl(txtRad.Text)
-        If UpRad <= 0 Then
-            If English Then
-                MsgBox("Surface Radias is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("Ｒ取半径が入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
-            End If
-            Return False
-        End If
-
-        If RdoBtn1way.Checked Then
-            way = 1
-        Else
-            way = 2
-        End If
-
-        If RdoBtnYes.Checked Then
-            G92 = 1
-        Else
-            G92 = 0
-        End If
-
-        FilePath = txtDir.Text & "\" & txtFile.Text
-        FilePath2 = txtDir.Text & "\" & txtFile2.Text
-
-        ' AngR holds the chamfer angle only for this check. It is overwritten at the step-angle
-        ' calculation below.
-        AngR = AngD * System.Math.PI / 180.0#
-
-        TanG = System.Math.Tan(AngR)
-        ' Length is the reference value. The depth must equal tan(angle) * length within 0.01.
-        ' With length 5 and angle 30, depth must be 2.88675 +/- 0.01. The LostFocus handlers keep
-        ' this true unless the length is edited afterwards.
-        If (Math.Abs(TanG * LengX - LengZ) > 0.01) Then
-            If English Then
-                MsgBox("Relation of Length,Angle,Depth is broken. Because Length is changed last." & vbCrLf & "Input Angle or Depth Once more.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("長さ、角度、深さの関係が壊れています。後から、基準となる長さを変更しました。" & vbCrLf & "角度または深さを入れ直して下さい。", MsgBoxStyle.OkOnly, "エラー！")
-            End If
-            Return False
-        End If
-
-        ' AngR is reused here as the step angle in radians, the surface pitch divided by the round
-        ' radius. With pitch 0.2 and radius 2 it is 0.1 rad.
-        AngR = Zkirikomi / UpRad
-        Dim AngRd As Double = AngD * System.Math.PI / 180.0#
-        Dim Bx As Double
-        Dim Atg As Double = System.Math.Tan(AngRd)
-        sinL = System.Math.Sin(AngRd)
-        cosL = System.Math.Cos(AngRd)
-        ' Ax minus Bx reduces to UpRad * tan(A/2). With R = 2 and A = 45: Ax = 1.4142, Bx =
-        ' 0.5858, so DDx = 0.8284 = 2 * tan(22.5).
-        Dim Ax As Double = UpRad * sinL
-        Bx = UpRad * (1.0# - cosL) / Atg
-        DDx = Ax - Bx
-
-        ' CInt rounds to the nearest whole number of steps. The next line then recomputes the step
-        ' so that Nnx steps span exactly the chamfer angle. For 45 degrees (0.7854 rad) at 0.1 rad
-        ' this gives 7.854, so Nnx = 8 and the step is 0.09817 rad.
-        Nnx = CInt(AngRd / AngR)
-        AngR = AngRd / Nnx
-        TanG = System.Math.Tan(AngR)
-        SinG = System.Math.Sin(AngR)
-        CosG = System.Math.Cos(AngR)
-
-        Kozai = New Box(-LengX - 40.0#, StartY, 0.0#, EndY)
-
-        Return True
+        End Try
     End Function
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click
         Dim Xx As Double, Yy As Double
@@ -589,37 +593,41 @@ Public Class FormRBall
     ''' gives 2.88675.
     ''' </summary>
     Private Sub txtAngle_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAngle.LostFocus
-        If Not txtAngle.Text = "" Then
-            If txtCLen.Text = "" Then
-                If English Then
-                    MessageBox.Show("First Input Length.", "Confirmation")
-                Else
-                    MessageBox.Show("面長さを基準にしています。先に面長さを入力して下さい。", "確認")
+        Try
+            If Not txtAngle.Text = "" Then
+                If txtCLen.Text = "" Then
+                    If English Then
+                        MessageBox.Show("First Input Length.", "Confirmation")
+                    Else
+                        MessageBox.Show("面長さを基準にしています。先に面長さを入力して下さい。", "確認")
+                    End If
+                    Exit Sub
                 End If
-                Exit Sub
-            End If
-            LengX = CDbl(txtCLen.Text)
-            If LengX <= 0.0# Then
-                If English Then
-                    MsgBox("Length is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("面長さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                LengX = CDbl(txtCLen.Text)
+                If LengX <= 0.0# Then
+                    If English Then
+                        MsgBox("Length is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("面長さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    Exit Sub
                 End If
-                Exit Sub
-            End If
-            AngD = CDbl(txtAngle.Text)
-            If AngD <= 0 Or AngD >= 90 Then
-                If English Then
-                    MsgBox("Input Angle while 0 < Angle < 90 degrees.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("角度は０＜角度＜９０度　の範囲で入力して下さい。", MsgBoxStyle.OkOnly, "エラー！")
+                AngD = CDbl(txtAngle.Text)
+                If AngD <= 0 Or AngD >= 90 Then
+                    If English Then
+                        MsgBox("Input Angle while 0 < Angle < 90 degrees.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("角度は０＜角度＜９０度　の範囲で入力して下さい。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    Exit Sub
                 End If
-                Exit Sub
+                AngR = AngD * System.Math.PI / 180.0#
+                LengZ = System.Math.Tan(AngR) * LengX
+                txtDepth.Text = Format(LengZ, "0.00000")
             End If
-            AngR = AngD * System.Math.PI / 180.0#
-            LengZ = System.Math.Tan(AngR) * LengX
-            txtDepth.Text = Format(LengZ, "0.00000")
-        End If
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     ''' <summary>
@@ -627,37 +635,41 @@ Public Class FormRBall
     ''' angle or depth that was edited wins.
     ''' </summary>
     Private Sub txtDepth_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDepth.LostFocus
-        If Not txtDepth.Text = "" Then
-            If txtCLen.Text = "" Then
-                If English Then
-                    MessageBox.Show("First Input Length.", "Confirmation")
-                Else
-                    MessageBox.Show("面長さを基準にしています。先に面長さを入力して下さい。", "確認")
+        Try
+            If Not txtDepth.Text = "" Then
+                If txtCLen.Text = "" Then
+                    If English Then
+                        MessageBox.Show("First Input Length.", "Confirmation")
+                    Else
+                        MessageBox.Show("面長さを基準にしています。先に面長さを入力して下さい。", "確認")
+                    End If
+                    Exit Sub
                 End If
-                Exit Sub
-            End If
-            LengX = CDbl(txtCLen.Text)
-            If LengX <= 0 Then
-                If English Then
-                    MsgBox("Length is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("面長さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                LengX = CDbl(txtCLen.Text)
+                If LengX <= 0 Then
+                    If English Then
+                        MsgBox("Length is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("面長さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    Exit Sub
                 End If
-                Exit Sub
-            End If
-            LengZ = CDbl(txtDepth.Text)
-            If LengZ <= 0 Then
-                If English Then
-                    MsgBox("Depth is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("深さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                LengZ = CDbl(txtDepth.Text)
+                If LengZ <= 0 Then
+                    If English Then
+                        MsgBox("Depth is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("深さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    Exit Sub
                 End If
-                Exit Sub
+                AngR = System.Math.Atan2(LengZ, LengX)
+                AngD = AngR * 180.0# / System.Math.PI
+                txtAngle.Text = Format(AngD, "0.00000")
             End If
-            AngR = System.Math.Atan2(LengZ, LengX)
-            AngD = AngR * 180.0# / System.Math.PI
-            txtAngle.Text = Format(AngD, "0.00000")
-        End If
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Sub btnEditC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditC.Click

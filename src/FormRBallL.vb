@@ -23,153 +23,159 @@ Public Class FormRBallL
             Return False
         End If
 
-        AngD = txtAngle.Text
-        If AngD <= 0.0 Or AngD >= 90.0 Then
-            If English Then
-                Call MsgBox("Input Angle while 0 < Angle < 90 degrees.", , "Error!")
-            Else
-                Call MsgBox("角度は０＜角度＜９０度　の範囲で入力して下さい。", , "エラー！")
+        Try
+            AngD = txtAngle.Text
+            If AngD <= 0.0 Or AngD >= 90.0 Then
+                If English Then
+                    Call MsgBox("Input Angle while 0 < Angle < 90 degrees.", , "Error!")
+                Else
+                    Call MsgBox("角度は０＜角度＜９０度　の範囲で入力して下さい。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
-        CutterD = txtDia.Text
-        If CutterD <= 0.0 Then
-            If English Then
-                Call MsgBox("Cutter Diameter is 0 or Minus Value.", , "Error!")
-            Else
-                Call MsgBox("工具径が入っていないか、マイナスの値が入っています。", , "エラー！")
+            CutterD = txtDia.Text
+            If CutterD <= 0.0 Then
+                If English Then
+                    Call MsgBox("Cutter Diameter is 0 or Minus Value.", , "Error!")
+                Else
+                    Call MsgBox("工具径が入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
-        CutR2 = CutterD / 2.0
-        NokosiRyo = txtNokosi.Text
-        If NokosiRyo < 0.0 Then
-            If English Then
-                Call MsgBox("Remainder is Minus Value. Input Plus Value.", , "Error!")
-            Else
-                Call MsgBox("残し量に、マイナスの値が入っています。", , "エラー！")
+            CutR2 = CutterD / 2.0
+            NokosiRyo = txtNokosi.Text
+            If NokosiRyo < 0.0 Then
+                If English Then
+                    Call MsgBox("Remainder is Minus Value. Input Plus Value.", , "Error!")
+                Else
+                    Call MsgBox("残し量に、マイナスの値が入っています。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
-        LengX = txtCLen.Text
-        If LengX <= 0.0 Then
-            If English Then
-                Call MsgBox("C Length is 0 or Minus Value.", , "Error!")
-            Else
-                Call MsgBox("Ｃ面長さが入っていないか、マイナスの値が入っています。", , "エラー！")
+            LengX = txtCLen.Text
+            If LengX <= 0.0 Then
+                If English Then
+                    Call MsgBox("C Length is 0 or Minus Value.", , "Error!")
+                Else
+                    Call MsgBox("Ｃ面長さが入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
-        LengZ = txtDepth.Text
-        If LengZ <= 0.0 Then
-            If English Then
-                Call MsgBox("Depth is 0 or Minus Value.", , "Error!")
-            Else
-                Call MsgBox("深さが入っていないか、マイナスの値が入っています。", , "エラー！")
+            LengZ = txtDepth.Text
+            If LengZ <= 0.0 Then
+                If English Then
+                    Call MsgBox("Depth is 0 or Minus Value.", , "Error!")
+                Else
+                    Call MsgBox("深さが入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
-        RapidZ = txtZrapid.Text
-        If RapidZ <= 0.0 Then
-            If English Then
-                Call MsgBox("Rapid Move Z Height is 0 or Minus Value.", , "Error!")
-            Else
-                Call MsgBox("早送り高さ＞０ で入力してください。", , "エラー！")
+            RapidZ = txtZrapid.Text
+            If RapidZ <= 0.0 Then
+                If English Then
+                    Call MsgBox("Rapid Move Z Height is 0 or Minus Value.", , "Error!")
+                Else
+                    Call MsgBox("早送り高さ＞０ で入力してください。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
-        Feed = txtFeed.Text
-        Speed = txtSpeed.Text
-        If Feed <= 0 Or Speed <= 0 Then
-            If English Then
-                Call MsgBox("Feed Rate or Spindle Speed is Zero, or Minus Value.", , "Error!")
-            Else
-                Call MsgBox("送り速度、または回転数が、０かマイナスです。", , "エラー！")
+            Feed = txtFeed.Text
+            Speed = txtSpeed.Text
+            If Feed <= 0 Or Speed <= 0 Then
+                If English Then
+                    Call MsgBox("Feed Rate or Spindle Speed is Zero, or Minus Value.", , "Error!")
+                Else
+                    Call MsgBox("送り速度、または回転数が、０かマイナスです。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
-        StartY = txtYstart.Text
-        EndY = txtYend.Text
-        Zkirikomi = txtZkirikomi.Text
-        If Zkirikomi <= 0.0 Then
-            If English Then
-                Call MsgBox("Interval of Surface is 0 or Minus Value.", , "Error!")
-            Else
-                Call MsgBox("表面ピッチが入っていないか、マイナスの値が入っています。", , "エラー！")
+            StartY = txtYstart.Text
+            EndY = txtYend.Text
+            Zkirikomi = txtZkirikomi.Text
+            If Zkirikomi <= 0.0 Then
+                If English Then
+                    Call MsgBox("Interval of Surface is 0 or Minus Value.", , "Error!")
+                Else
+                    Call MsgBox("表面ピッチが入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
-        UpRad = txtRad.Text
-        If UpRad <= 0.0 Then
-            If English Then
-                Call MsgBox("Surface Radias is 0 or Minus Value.", , "Error!")
-            Else
-                Call MsgBox("Ｒ取半径が入っていないか、マイナスの値が入っています。", , "エラー！")
+            UpRad = txtRad.Text
+            If UpRad <= 0.0 Then
+                If English Then
+                    Call MsgBox("Surface Radias is 0 or Minus Value.", , "Error!")
+                Else
+                    Call MsgBox("Ｒ取半径が入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
+                Return False
             End If
-            Return False
-        End If
 
-        If RdoBtn1way.Checked Then
-            way = 1
-        Else
-            way = 2
-        End If
-        If RdoBtnYes.Checked Then
-            G92 = 1
-        Else
-            G92 = 0
-        End If
-
-        ' Both paths are rebuilt on every call, so edits to the folder or names take effect on the
-        ' next run.
-        FilePath = txtDir.Text + "\" & txtFile.Text
-        FilePath2 = txtDir.Text + "\" & txtFile2.Text
-        AngR = AngD * Math.PI / 180.0
-        tanG = Math.Tan(AngR)
-        ' The LostFocus handlers tie angle and depth to the length. If the length is edited
-        ' afterwards, tan(angle) × length no longer matches the depth and the run stops here.
-        ' Example: length 3 at 30 degrees needs depth 1.73205.
-        If Math.Abs(tanG * LengX - LengZ) > 0.01 Then
-            If English Then
-                Call MsgBox("Relation of Length,Angle,Depth is broken. Because Length is changed last." + vbCrLf + "Input Angle or Depth Once more.", , "Error!")
+            If RdoBtn1way.Checked Then
+                way = 1
             Else
-                Call MsgBox("長さ、角度、深さの関係が壊れています。後から、基準となる長さを変更しました。" + vbCrLf + "角度または深さを入れ直して下さい。", , "エラー！")
+                way = 2
             End If
+            If RdoBtnYes.Checked Then
+                G92 = 1
+            Else
+                G92 = 0
+            End If
+
+            ' Both paths are rebuilt on every call, so edits to the folder or names take effect on the
+            ' next run.
+            FilePath = txtDir.Text + "\" & txtFile.Text
+            FilePath2 = txtDir.Text + "\" & txtFile2.Text
+            AngR = AngD * Math.PI / 180.0
+            tanG = Math.Tan(AngR)
+            ' The LostFocus handlers tie angle and depth to the length. If the length is edited
+            ' afterwards, tan(angle) × length no longer matches the depth and the run stops here.
+            ' Example: length 3 at 30 degrees needs depth 1.73205.
+            If Math.Abs(tanG * LengX - LengZ) > 0.01 Then
+                If English Then
+                    Call MsgBox("Relation of Length,Angle,Depth is broken. Because Length is changed last." + vbCrLf + "Input Angle or Depth Once more.", , "Error!")
+                Else
+                    Call MsgBox("長さ、角度、深さの関係が壊れています。後から、基準となる長さを変更しました。" + vbCrLf + "角度または深さを入れ直して下さい。", , "エラー！")
+                End If
+                Return False
+            End If
+
+            '-----------------------------------------------------------------------------
+            AngR = Zkirikomi / UpRad
+            Dim LAng, Ltan, Lx, Lz As Double
+            ' LAng is the sweep of the fillet, the complement of the chamfer angle. The 0 < AngD < 90
+            ' check keeps it above zero and keeps Ltan finite.
+            LAng = (90.0 - AngD) * Math.PI / 180.0
+            Ltan = Math.Tan(LAng)
+            sinL = Math.Sin(LAng)
+            cosL = Math.Cos(LAng)
+            Lx = UpRad * sinL
+            ' Example: R5 at 45 degrees gives Lx 3.5355 and Lz 5 × 0.29289 / 1 = 1.4645, so DDx is
+            ' 2.0711.
+            Lz = UpRad * (1.0 - cosL) / Ltan
+            DDx = Lx - Lz '基準の工具位置のずれ
+            ' AngR is the step angle here: an arc of Zkirikomi on radius UpRad. Example: pitch 0.5 on
+            ' R5 gives 0.1 rad; at 45 degrees LAng is 0.7854, so Nnx is about 7.85. A pitch longer
+            ' than the arc still takes one step.
+            Nnx = Math.Max(1, LAng / AngR)
+            ' The step angle is taken back from Nnx, so the passes that count up to Nnx advance LAng /
+            ' Nnx each. sinG and cosG below are used by both writers in btnExe_Click.
+            AngR = LAng / Nnx
+            tanG = Math.Tan(AngR)
+            sinG = Math.Sin(AngR)
+            cosG = Math.Cos(AngR)
+            'グラフ作成に使うので、座標軸の位置は最大加工点からのマージンをとる
+            Kozai = New Box(-(LengX + 40.0), StartY, 0.0, EndY)
+
+            Return True
+        Catch ex As Exception
+            Call MsgBox(ex.Message)
             Return False
-        End If
-
-        '-----------------------------------------------------------------------------
-        AngR = Zkirikomi / UpRad
-        Dim LAng, Ltan, Lx, Lz As Double
-        ' LAng is the sweep of the fillet, the complement of the chamfer angle. The 0 < AngD < 90
-        ' check keeps it above zero and keeps Ltan finite.
-        LAng = (90.0 - AngD) * Math.PI / 180.0
-        Ltan = Math.Tan(LAng)
-        sinL = Math.Sin(LAng)
-        cosL = Math.Cos(LAng)
-        Lx = UpRad * sinL
-        ' Example: R5 at 45 degrees gives Lx 3.5355 and Lz 5 × 0.29289 / 1 = 1.4645, so DDx is
-        ' 2.0711.
-        Lz = UpRad * (1.0 - cosL) / Ltan
-        DDx = Lx - Lz '基準の工具位置のずれ
-        ' AngR is the step angle here: an arc of Zkirikomi on radius UpRad. Example: pitch 0.5 on
-        ' R5 gives 0.1 rad; at 45 degrees LAng is 0.7854, so Nnx is about 7.85.
-        Nnx = LAng / AngR
-        ' The step angle is taken back from Nnx, so the passes that count up to Nnx advance LAng /
-        ' Nnx each. sinG and cosG below are used by both writers in btnExe_Click.
-        AngR = LAng / Nnx
-        tanG = Math.Tan(AngR)
-        sinG = Math.Sin(AngR)
-        cosG = Math.Cos(AngR)
-        'グラフ作成に使うので、座標軸の位置は最大加工点からのマージンをとる
-        Kozai = New Box(-(LengX + 40.0), StartY, 0.0, EndY)
-
-        Return True
+        End Try
     End Function
 
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click
         Try
-            ' Non-numeric input makes analysis throw, and the Catch below shows the message.
+            ' analysis reports non-numeric input itself and returns False.
             If analysis() = False Then Return
 
             'ファイルが同じ名前で存在していたら警告を出す
@@ -550,74 +556,82 @@ Public Class FormRBallL
 
     '角度からデプスの再計算
     Private Sub txtAngle_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAngle.LostFocus
-        If txtAngle.Text = "" Then Exit Sub
-        If txtCLen.Text = "" Then
-            If English Then
-                Call MessageBox.Show("First Input Length.", "Confirmation")
-            Else
-                Call MessageBox.Show("面長さを基準にしています。先に面長さを入力して下さい。", "確認")
+        Try
+            If txtAngle.Text = "" Then Exit Sub
+            If txtCLen.Text = "" Then
+                If English Then
+                    Call MessageBox.Show("First Input Length.", "Confirmation")
+                Else
+                    Call MessageBox.Show("面長さを基準にしています。先に面長さを入力して下さい。", "確認")
+                End If
+                Exit Sub
             End If
-            Exit Sub
-        End If
-        LengX = txtCLen.Text
-        If LengX <= 0.0 Then
-            If English Then
-                Call MsgBox("Length is 0 or Minus Value.", , "Error!")
-            Else
-                Call MsgBox("面長さが入っていないか、マイナスの値が入っています。", , "エラー！")
+            LengX = txtCLen.Text
+            If LengX <= 0.0 Then
+                If English Then
+                    Call MsgBox("Length is 0 or Minus Value.", , "Error!")
+                Else
+                    Call MsgBox("面長さが入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
+                Exit Sub
             End If
-            Exit Sub
-        End If
-        AngD = txtAngle.Text
-        If AngD <= 0.0 Or AngD >= 90.0 Then
-            If English Then
-                Call MsgBox("Input Angle while 0 < Angle < 90 degrees.", , "Error!")
-            Else
-                Call MsgBox("角度は０＜角度＜９０度　の範囲で入力して下さい。", , "エラー！")
+            AngD = txtAngle.Text
+            If AngD <= 0.0 Or AngD >= 90.0 Then
+                If English Then
+                    Call MsgBox("Input Angle while 0 < Angle < 90 degrees.", , "Error!")
+                Else
+                    Call MsgBox("角度は０＜角度＜９０度　の範囲で入力して下さい。", , "エラー！")
+                End If
+                Exit Sub
             End If
-            Exit Sub
-        End If
-        AngR = AngD * Math.PI / 180.0
-        LengZ = Math.Tan(AngR) * LengX
-        ' Five decimals keep tan(angle) × length within the 0.01 tolerance checked in analysis.
-        txtDepth.Text = Format(LengZ, "0.00000")
+            AngR = AngD * Math.PI / 180.0
+            LengZ = Math.Tan(AngR) * LengX
+            ' Five decimals keep tan(angle) × length within the 0.01 tolerance checked in analysis.
+            txtDepth.Text = Format(LengZ, "0.00000")
 
+        Catch ex As Exception
+            Call MsgBox(ex.Message)
+        End Try
     End Sub
 
     '深さから角度の再計算
     Private Sub txtDepth_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDepth.LostFocus
-        If txtDepth.Text = "" Then Exit Sub
-        If txtCLen.Text = "" Then
-            If English Then
-                Call MessageBox.Show("First Input Length.", "Confirmation")
-            Else
-                Call MessageBox.Show("面長さを基準にしています。先に面長さを入力して下さい。", "確認")
+        Try
+            If txtDepth.Text = "" Then Exit Sub
+            If txtCLen.Text = "" Then
+                If English Then
+                    Call MessageBox.Show("First Input Length.", "Confirmation")
+                Else
+                    Call MessageBox.Show("面長さを基準にしています。先に面長さを入力して下さい。", "確認")
+                End If
+                Exit Sub
             End If
-            Exit Sub
-        End If
-        LengX = txtCLen.Text
-        If LengX <= 0.0 Then
-            If English Then
-                Call MsgBox("Length is 0 or Minus Value.", , "Error!")
-            Else
-                Call MsgBox("面長さが入っていないか、マイナスの値が入っています。", , "エラー！")
+            LengX = txtCLen.Text
+            If LengX <= 0.0 Then
+                If English Then
+                    Call MsgBox("Length is 0 or Minus Value.", , "Error!")
+                Else
+                    Call MsgBox("面長さが入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
+                Exit Sub
             End If
-            Exit Sub
-        End If
-        LengZ = txtDepth.Text
-        If LengZ <= 0.0 Then
-            If English Then
-                Call MsgBox("Depth is 0 or Minus Value.", , "Error!")
-            Else
-                Call MsgBox("深さが入っていないか、マイナスの値が入っています。", , "エラー！")
+            LengZ = txtDepth.Text
+            If LengZ <= 0.0 Then
+                If English Then
+                    Call MsgBox("Depth is 0 or Minus Value.", , "Error!")
+                Else
+                    Call MsgBox("深さが入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
+                Exit Sub
             End If
-            Exit Sub
-        End If
-        ' Length and depth are both positive here, so the angle falls strictly between 0 and 90
-        ' degrees.
-        AngR = Math.Atan2(LengZ, LengX)
-        AngD = AngR * 180.0 / Math.PI
-        txtAngle.Text = Format(AngD, "0.00000")
+            ' Length and depth are both positive here, so the angle falls strictly between 0 and 90
+            ' degrees.
+            AngR = Math.Atan2(LengZ, LengX)
+            AngD = AngR * 180.0 / Math.PI
+            txtAngle.Text = Format(AngD, "0.00000")
+        Catch ex As Exception
+            Call MsgBox(ex.Message)
+        End Try
     End Sub
 
     'エディタの起動

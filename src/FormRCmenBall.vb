@@ -8,8 +8,7 @@ Public Class FormRCmenBall
     ''' <summary>
     ''' Checks and converts every field, stores the results in shared fields, and derives the step
     ''' angle and count used by generation, display and timing. Returns False after showing a
-    ''' message on the first field that fails. Text that is not a number makes CDbl or CInt throw,
-    ''' so callers get an exception, not False.
+    ''' message on the first field that fails, including text that is not a number.
     ''' </summary>
     Private Function analysis() As Boolean
 
@@ -30,158 +29,164 @@ Public Class FormRCmenBall
             Return (False)
         End If
 
-        ' The angle is fixed at 45 degrees; the LengZ copy and the trig values below depend on it.
-        AngD = 45.0        '  Ｃ面の角度
-        '
-        CutterD = CDbl(txtDia.Text)      ' Ｃ面カッター直径
-        If (CutterD <= 0.0) Then
-            ' 工具径が入っていないか、マイナスの値が入っています。
-            ' Cutter Diameter is 0 or Minus Value.
-            If English Then
-                MsgBox("Cutter Diameter is 0 or Minus Value.", , "Error!")
-            Else
-                MsgBox("工具径が入っていないか、マイナスの値が入っています。", , "エラー！")
+        Try
+            ' The angle is fixed at 45 degrees; the LengZ copy and the trig values below depend on it.
+            AngD = 45.0        '  Ｃ面の角度
+            '
+            CutterD = CDbl(txtDia.Text)      ' Ｃ面カッター直径
+            If (CutterD <= 0.0) Then
+                ' 工具径が入っていないか、マイナスの値が入っています。
+                ' Cutter Diameter is 0 or Minus Value.
+                If English Then
+                    MsgBox("Cutter Diameter is 0 or Minus Value.", , "Error!")
+                Else
+                    MsgBox("工具径が入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
+
+                Return (False)
             End If
 
-            Return (False)
-        End If
+            CutR2 = CutterD / 2.0
 
-        CutR2 = CutterD / 2.0
+            NokosiRyo = CDbl(txtNokosi.Text)     '  フライス機の残し量
+            If (NokosiRyo < 0.0) Then
+                ' 残し量に、マイナスの値が入っています。
+                '   Remainder is Minus Value. Input Plus Value.
+                If English Then
+                    MsgBox("Remainder is Minus Value. Input Plus Value.", , "Error!")
+                Else
+                    MsgBox("残し量に、マイナスの値が入っています。", , "エラー！")
+                End If
 
-        NokosiRyo = CDbl(txtNokosi.Text)     '  フライス機の残し量
-        If (NokosiRyo < 0.0) Then
-            ' 残し量に、マイナスの値が入っています。
-            '   Remainder is Minus Value. Input Plus Value.
-            If English Then
-                MsgBox("Remainder is Minus Value. Input Plus Value.", , "Error!")
-            Else
-                MsgBox("残し量に、マイナスの値が入っています。", , "エラー！")
+                Return (False)
             End If
 
-            Return (False)
-        End If
+            LengX = CDbl(txtCLen.Text)    ' Ｃ面の長さ Ｘ方向の長さ
+            ' Z length equals X length only because the angle is 45 degrees.
+            LengZ = LengX              ' Ｃ面の長さ Ｚ方向の長さ
+            If (LengX <= 0.0) Then
+                ' Ｃ面長さが入っていないか、マイナスの値が入っています。
+                ' C Length is 0 or Minus Value.
+                If English Then
+                    MsgBox("C Length is 0 or Minus Value.", , "Error!")
+                Else
+                    MsgBox("Ｃ面長さが入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
 
-        LengX = CDbl(txtCLen.Text)    ' Ｃ面の長さ Ｘ方向の長さ
-        ' Z length equals X length only because the angle is 45 degrees.
-        LengZ = LengX              ' Ｃ面の長さ Ｚ方向の長さ
-        If (LengX <= 0.0) Then
-            ' Ｃ面長さが入っていないか、マイナスの値が入っています。
-            ' C Length is 0 or Minus Value.
-            If English Then
-                MsgBox("C Length is 0 or Minus Value.", , "Error!")
-            Else
-                MsgBox("Ｃ面長さが入っていないか、マイナスの値が入っています。", , "エラー！")
+                Return (False)
             End If
 
-            Return (False)
-        End If
+            RapidZ = CDbl(txtZrapid.Text)      '  早送り高さ Ｚ＋ 位置
+            If (RapidZ <= 0.0) Then
+                ' 早送り高さ＞０ で入力してください。
+                ' Rapid Move Z Height is 0 or Minus Value.
+                If English Then
+                    MsgBox("Rapid Move Z Height is 0 or Minus Value.", , "Error!")
+                Else
+                    MsgBox("早送り高さ＞０ で入力してください。", , "エラー！")
+                End If
 
-        RapidZ = CDbl(txtZrapid.Text)      '  早送り高さ Ｚ＋ 位置
-        If (RapidZ <= 0.0) Then
-            ' 早送り高さ＞０ で入力してください。
-            ' Rapid Move Z Height is 0 or Minus Value.
-            If English Then
-                MsgBox("Rapid Move Z Height is 0 or Minus Value.", , "Error!")
-            Else
-                MsgBox("早送り高さ＞０ で入力してください。", , "エラー！")
+                Return (False)
             End If
 
-            Return (False)
-        End If
 
+            ' CInt rounds to the nearest whole number (halves go to even), so a feed of 12.5 becomes
+            ' 12 before it is written as F.
+            Feed = CInt(txtFeed.Text)    ' フライス機の送り速度
+            Speed = CInt(txtSpeed.Text)   ' 回転数
+            If (Feed <= 0) Or (Speed <= 0) Then
+                ' 送り速度、または回転数が、０かマイナスです。
+                ' Feed Rate or Spindle Speed is Zero, or Minus Value.
+                If English Then
+                    MsgBox("Feed Rate or Spindle Speed is Zero, or Minus Value.", , "Error!")
+                Else
+                    MsgBox("送り速度、または回転数が、０かマイナスです。", , "エラー！")
+                End If
 
-        ' CInt rounds to the nearest whole number (halves go to even), so a feed of 12.5 becomes
-        ' 12 before it is written as F.
-        Feed = CInt(txtFeed.Text)    ' フライス機の送り速度
-        Speed = CInt(txtSpeed.Text)   ' 回転数
-        If (Feed <= 0) Or (Speed <= 0) Then
-            ' 送り速度、または回転数が、０かマイナスです。
-            ' Feed Rate or Spindle Speed is Zero, or Minus Value.
-            If English Then
-                MsgBox("Feed Rate or Spindle Speed is Zero, or Minus Value.", , "Error!")
-            Else
-                MsgBox("送り速度、または回転数が、０かマイナスです。", , "エラー！")
+                Return (False)
             End If
 
-            Return (False)
-        End If
+            StartY = CDbl(txtYstart.Text)  '  Ｙ軸開始位置
+            EndY = CDbl(txtYend.Text)    '  Ｙ軸終了位置
+            Zkirikomi = CDbl(txtZkirikomi.Text)  ' 表面ピッチ
+            If (Zkirikomi <= 0.0) Then
+                ' 表面ピッチが入っていないか、マイナスの値が入っています。
+                '  Interval of Surface is 0 or Minus Value.
+                If English Then
+                    MsgBox("Interval of Surface is 0 or Minus Value.", , "Error!")
+                Else
+                    MsgBox("表面ピッチが入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
 
-        StartY = CDbl(txtYstart.Text)  '  Ｙ軸開始位置
-        EndY = CDbl(txtYend.Text)    '  Ｙ軸終了位置
-        Zkirikomi = CDbl(txtZkirikomi.Text)  ' 表面ピッチ
-        If (Zkirikomi <= 0.0) Then
-            ' 表面ピッチが入っていないか、マイナスの値が入っています。
-            '  Interval of Surface is 0 or Minus Value.
-            If English Then
-                MsgBox("Interval of Surface is 0 or Minus Value.", , "Error!")
-            Else
-                MsgBox("表面ピッチが入っていないか、マイナスの値が入っています。", , "エラー！")
+                Return (False)
             End If
 
-            Return (False)
-        End If
+            UpRad = CDbl(txtRad.Text)   ' Ｒ取りの半径
+            If (UpRad <= 0.0) Then
+                ' Ｒ取半径が入っていないか、マイナスの値が入っています。
+                '   Surface Radias is 0 or Minus Value.
+                If English Then
+                    MsgBox("Surface Radias is 0 or Minus Value.", , "Error!")
+                Else
+                    MsgBox("Ｒ取半径が入っていないか、マイナスの値が入っています。", , "エラー！")
+                End If
 
-        UpRad = CDbl(txtRad.Text)   ' Ｒ取りの半径
-        If (UpRad <= 0.0) Then
-            ' Ｒ取半径が入っていないか、マイナスの値が入っています。
-            '   Surface Radias is 0 or Minus Value.
-            If English Then
-                MsgBox("Surface Radias is 0 or Minus Value.", , "Error!")
-            Else
-                MsgBox("Ｒ取半径が入っていないか、マイナスの値が入っています。", , "エラー！")
+                Return (False)
             End If
 
+            If (RdoBtn1way.Checked = True) Then
+                way = 1
+            Else
+                way = 2
+            End If
+
+            If (RdoBtnYes.Checked = True) Then
+                G92 = 1
+            Else
+                G92 = 0
+            End If
+
+            ' Joined with a single backslash, so a folder that already ends in one gives a doubled
+            ' separator.
+            FilePath = txtDir.Text + "\" + txtFile.Text
+            FilePath2 = txtDir.Text + "\" + txtFile2.Text
+
+
+            Dim theta As Double
+            theta = (AngD * Math.PI / 180.0)    '  Ｃ面の角度
+            Dim tanL As Double = Math.Tan(theta)
+            sinL = Math.Sin(theta)
+            cosL = Math.Cos(theta)
+
+            Dim dy As Double
+            Dim yy As Double          'ｒ＝UpRad   ｒcosL=nokosiRyo + CutR2
+            ' Worked example with UpRad 5: yy = 5 x 0.7071 = 3.536, dy = 5 x 0.2929 / 1 = 1.464, DDx =
+            ' 2.071.
+            yy = UpRad * sinL
+            dy = UpRad * (1.0 - cosL) / tanL
+            DDx = yy - dy             '  Ｒ取りの端から、ボールエンド外周の最低点までの距離
+
+            '   微小角度での回転数
+            AngR = Zkirikomi / UpRad       '  ボールエンドの回転角度
+            ' The count is rounded, and AngR is recomputed so that exactly Nnx steps cover the 45
+            ' degrees. Example: pitch 0.5 and UpRad 5 give 0.1 rad, 0.7854 / 0.1 = 7.85, Nnx = 8, AngR
+            ' = 0.0982. The step actually used can differ from the entered pitch, and a pitch longer
+            ' than the arc still takes one step.
+            Nnx = Math.Max(1, CInt(theta / AngR))
+            AngR = theta / Nnx      '  分割したあとの一分割の角度
+
+            '   分割された角度での、sinとcos の値
+            TanG = Tan(AngR)
+            SinG = Sin(AngR)
+            CosG = Cos(AngR)
+
+            Kozai = New Box(-LengX - 40.0, StartY, 0.0, EndY)
+
+            Return (True)
+        Catch ex As Exception
+            MsgBox(ex.Message)
             Return (False)
-        End If
-
-        If (RdoBtn1way.Checked = True) Then
-            way = 1
-        Else
-            way = 2
-        End If
-
-        If (RdoBtnYes.Checked = True) Then
-            G92 = 1
-        Else
-            G92 = 0
-        End If
-
-        ' Joined with a single backslash, so a folder that already ends in one gives a doubled
-        ' separator.
-        FilePath = txtDir.Text + "\" + txtFile.Text
-        FilePath2 = txtDir.Text + "\" + txtFile2.Text
-
-
-        Dim theta As Double
-        theta = (AngD * Math.PI / 180.0)    '  Ｃ面の角度
-        Dim tanL As Double = Math.Tan(theta)
-        sinL = Math.Sin(theta)
-        cosL = Math.Cos(theta)
-
-        Dim dy As Double
-        Dim yy As Double          'ｒ＝UpRad   ｒcosL=nokosiRyo + CutR2
-        ' Worked example with UpRad 5: yy = 5 x 0.7071 = 3.536, dy = 5 x 0.2929 / 1 = 1.464, DDx =
-        ' 2.071.
-        yy = UpRad * sinL
-        dy = UpRad * (1.0 - cosL) / tanL
-        DDx = yy - dy             '  Ｒ取りの端から、ボールエンド外周の最低点までの距離
-
-        '   微小角度での回転数
-        AngR = Zkirikomi / UpRad       '  ボールエンドの回転角度
-        ' The count is rounded, and AngR is recomputed so that exactly Nnx steps cover the 45
-        ' degrees. Example: pitch 0.5 and UpRad 5 give 0.1 rad, 0.7854 / 0.1 = 7.85, Nnx = 8, AngR
-        ' = 0.0982. The step actually used can differ from the entered pitch.
-        Nnx = CInt(theta / AngR)
-        AngR = theta / Nnx      '  分割したあとの一分割の角度
-
-        '   分割された角度での、sinとcos の値
-        TanG = Tan(AngR)
-        SinG = Sin(AngR)
-        CosG = Cos(AngR)
-
-        Kozai = New Box(-LengX - 40.0, StartY, 0.0, EndY)
-
-        Return (True)
+        End Try
     End Function
 
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click

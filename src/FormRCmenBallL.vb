@@ -23,140 +23,144 @@ Public Class FormRCmenBallL
             analysis = False
             Exit Function
         End If
-        ' The chamfer angle is fixed. Angle below is its complement, 45° = 0.7854 rad.
-        AngD = 45.0   'deg
-        CutterD = CDbl(txtDia.Text)
-        If CutterD <= 0 Then
-            If English Then
-                MsgBox("Cutter Diameter is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("工具径が入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+        Try
+            ' The chamfer angle is fixed. Angle below is its complement, 45° = 0.7854 rad.
+            AngD = 45.0   'deg
+            CutterD = CDbl(txtDia.Text)
+            If CutterD <= 0 Then
+                If English Then
+                    MsgBox("Cutter Diameter is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("工具径が入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                analysis = False
+                Exit Function
             End If
-            analysis = False
-            Exit Function
-        End If
-        CutR2 = CutterD / 2.0
-        NokosiRyo = CDbl(txtNokosi.Text)
-        ' A zero allowance is accepted; only negative values are refused.
-        If NokosiRyo < 0 Then
-            If English Then
-                MsgBox("Remainder is Minus Value. Input Plus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("残し量に、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+            CutR2 = CutterD / 2.0
+            NokosiRyo = CDbl(txtNokosi.Text)
+            ' A zero allowance is accepted; only negative values are refused.
+            If NokosiRyo < 0 Then
+                If English Then
+                    MsgBox("Remainder is Minus Value. Input Plus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("残し量に、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                analysis = False
+                Exit Function
             End If
-            analysis = False
-            Exit Function
-        End If
-        LengX = CDbl(txtCLen.Text)
-        ' A 45° chamfer has equal legs, so the Z length equals the X length.
-        LengZ = LengX
-        If LengX <= 0 Then
-            If English Then
-                MsgBox("C Length is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("Ｃ面長さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+            LengX = CDbl(txtCLen.Text)
+            ' A 45° chamfer has equal legs, so the Z length equals the X length.
+            LengZ = LengX
+            If LengX <= 0 Then
+                If English Then
+                    MsgBox("C Length is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("Ｃ面長さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                analysis = False
+                Exit Function
             End If
-            analysis = False
-            Exit Function
-        End If
-        RapidZ = CDbl(txtZrapid.Text)
-        If RapidZ <= 0 Then
-            If English Then
-                MsgBox("Rapid Move Z Height is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("早送り高さ＞０ で入力してください。", MsgBoxStyle.OkOnly, "エラー！")
+            RapidZ = CDbl(txtZrapid.Text)
+            If RapidZ <= 0 Then
+                If English Then
+                    MsgBox("Rapid Move Z Height is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("早送り高さ＞０ で入力してください。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                analysis = False
+                Exit Function
             End If
-            analysis = False
-            Exit Function
-        End If
-        ' CInt rounds a fractional feed or speed to a whole number. Text that is not a number
-        ' makes CDbl or CInt throw, and btnExe's Try reports that as a message.
-        Feed = CInt(txtFeed.Text)
-        Speed = CInt(txtSpeed.Text)
-        If Feed <= 0 Or Speed <= 0 Then
-            If English Then
-                MsgBox("Feed Rate or Spindle Speed is Zero, or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("送り速度、または回転数が、０かマイナスです。", MsgBoxStyle.OkOnly, "エラー！")
+            ' CInt rounds a fractional feed or speed to a whole number. Text that is not a number
+            ' makes CDbl or CInt throw, and the Catch below reports that as a message.
+            Feed = CInt(txtFeed.Text)
+            Speed = CInt(txtSpeed.Text)
+            If Feed <= 0 Or Speed <= 0 Then
+                If English Then
+                    MsgBox("Feed Rate or Spindle Speed is Zero, or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("送り速度、または回転数が、０かマイナスです。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                analysis = False
+                Exit Function
             End If
-            analysis = False
-            Exit Function
-        End If
-        ' StartY and EndY are not range-checked. Either order is accepted, and the first cut runs
-        ' from StartY to EndY.
-        StartY = CDbl(txtYstart.Text)
-        EndY = CDbl(txtYend.Text)
-        Zkirikomi = CDbl(txtZkirikomi.Text)
-        If Zkirikomi <= 0 Then
-            If English Then
-                MsgBox("Interval of Surface is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("表面ピッチが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+            ' StartY and EndY are not range-checked. Either order is accepted, and the first cut runs
+            ' from StartY to EndY.
+            StartY = CDbl(txtYstart.Text)
+            EndY = CDbl(txtYend.Text)
+            Zkirikomi = CDbl(txtZkirikomi.Text)
+            If Zkirikomi <= 0 Then
+                If English Then
+                    MsgBox("Interval of Surface is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("表面ピッチが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                analysis = False
+                Exit Function
             End If
-            analysis = False
-            Exit Function
-        End If
-        UpRad = CDbl(txtRad.Text)
-        If UpRad <= 0 Then
-            If English Then
-                MsgBox("Surface Radias is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-            Else
-                MsgBox("Ｒ取半径が入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+            UpRad = CDbl(txtRad.Text)
+            If UpRad <= 0 Then
+                If English Then
+                    MsgBox("Surface Radias is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("Ｒ取半径が入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                analysis = False
+                Exit Function
             End If
+            If RdoBtn1way.Checked = True Then
+                way = 1
+            Else
+                way = 2
+            End If
+            If RdoBtnYes.Checked = True Then
+                G92 = 1
+            Else
+                G92 = 0
+            End If
+            ' The paths are rebuilt on every call, so display, time and Execute always use the current
+            ' folder and file names.
+            FilePath = txtDir.Text & "\" & txtFile.Text
+            FilePath2 = txtDir.Text & "\" & txtFile2.Text
+
+            Dim TanL As Double
+
+            Dim Angle As Double         'rad
+            Angle = (90.0 - AngD) * Math.PI / 180.0
+            TanL = Math.Tan(Angle)
+            SinL = Math.Sin(Angle)
+            CosL = Math.Cos(Angle)
+
+            Dim TX1 As Double
+            Dim TZ1 As Double
+
+            TX1 = UpRad * SinL
+            TZ1 = UpRad * (1.0 - CosL) / TanL
+
+            ' This offset is used in every Z below. For radius 5 at 45°: TX1 = 3.536, TZ1 = 1.464, DDx
+            ' = 2.071.
+            DDx = TX1 - TZ1
+
+            AngR = Zkirikomi / UpRad
+            ' Rounds the step count over the 45° arc, taking the pitch as arc length on the fillet
+            ' radius. For example, radius 5 and pitch 0.2 give 0.7854/0.04 = 19.6, so Nnx = 20. A
+            ' pitch above about 1.57 times the radius still takes one step.
+            Nnx = Math.Max(1, CInt(Angle / AngR))
+
+            ' Recomputed so that exactly Nnx equal steps span Angle: 0.7854/20 = 0.03927 rad in the
+            ' example, which is a surface pitch of 0.196.
+            AngR = Angle / Nnx
+
+            TanG = Math.Tan(AngR)
+            SinG = Math.Sin(AngR)
+            CosG = Math.Cos(AngR)
+
+            Kozai = New Box(-LengX - 40.0, StartY, 0.0, EndY)
+
+            analysis = True
+        Catch ex As Exception
+            MsgBox(ex.Message)
             analysis = False
-            Exit Function
-        End If
-        If RdoBtn1way.Checked = True Then
-            way = 1
-        Else
-            way = 2
-        End If
-        If RdoBtnYes.Checked = True Then
-            G92 = 1
-        Else
-            G92 = 0
-        End If
-        ' The paths are rebuilt on every call, so display, time and Execute always use the current
-        ' folder and file names.
-        FilePath = txtDir.Text & "\" & txtFile.Text
-        FilePath2 = txtDir.Text & "\" & txtFile2.Text
-
-        Dim TanL As Double
-
-        Dim Angle As Double         'rad
-        Angle = (90.0 - AngD) * Math.PI / 180.0
-        TanL = Math.Tan(Angle)
-        SinL = Math.Sin(Angle)
-        CosL = Math.Cos(Angle)
-
-        Dim TX1 As Double
-        Dim TZ1 As Double
-
-        TX1 = UpRad * SinL
-        TZ1 = UpRad * (1.0 - CosL) / TanL
-
-        ' This offset is used in every Z below. For radius 5 at 45°: TX1 = 3.536, TZ1 = 1.464, DDx
-        ' = 2.071.
-        DDx = TX1 - TZ1
-
-        AngR = Zkirikomi / UpRad
-        ' Rounds the step count over the 45° arc, taking the pitch as arc length on the fillet
-        ' radius. For example, radius 5 and pitch 0.2 give 0.7854/0.04 = 19.6, so Nnx = 20. A
-        ' pitch above about 1.57 times the radius rounds Nnx to 0. The next line then makes AngR
-        ' infinite and the main program gets no passes.
-        Nnx = CInt(Angle / AngR)
-
-        ' Recomputed so that exactly Nnx equal steps span Angle: 0.7854/20 = 0.03927 rad in the
-        ' example, which is a surface pitch of 0.196.
-        AngR = Angle / Nnx
-
-        TanG = Math.Tan(AngR)
-        SinG = Math.Sin(AngR)
-        CosG = Math.Cos(AngR)
-
-        Kozai = New Box(-LengX - 40.0, StartY, 0.0, EndY)
-
-        analysis = True
+        End Try
 
     End Function
 

@@ -29,189 +29,194 @@ Public Class FormRadius
             Exit Function
         End If
 
-        ' The body runs once: each branch leaves through Exit Function or Exit Do.
-        Do
-            AngD = CDbl(txtAngle.Text)
-            ' The angle must lie strictly between 0 and 90 so that TanG is positive and finite. Yn
-            ' and Kb later divide by TanG.
-            If (AngD <= 0.0 Or AngD >= 90.0) Then
-                If English Then
-                    MsgBox("Input Angle while 0 < Angle < 90 degrees.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("角度は０＜角度＜９０度　の範囲で入力して下さい。", MsgBoxStyle.OkOnly, "エラー！")
+        Try
+            ' The body runs once: each branch leaves through Exit Function or Exit Do.
+            Do
+                AngD = CDbl(txtAngle.Text)
+                ' The angle must lie strictly between 0 and 90 so that TanG is positive and finite. Yn
+                ' and Kb later divide by TanG.
+                If (AngD <= 0.0 Or AngD >= 90.0) Then
+                    If English Then
+                        MsgBox("Input Angle while 0 < Angle < 90 degrees.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("角度は０＜角度＜９０度　の範囲で入力して下さい。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    analysis = False
+                    Exit Function
                 End If
-                analysis = False
-                Exit Function
-            End If
 
-            CutterD = CDbl(txtDia.Text)
-            If (CutterD <= 0) Then
-                If English Then
-                    MsgBox("Cutter Diameter is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("工具径が入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                CutterD = CDbl(txtDia.Text)
+                If (CutterD <= 0) Then
+                    If English Then
+                        MsgBox("Cutter Diameter is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("工具径が入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    analysis = False
+                    Exit Function
                 End If
-                analysis = False
-                Exit Function
-            End If
-            CutR2 = CutterD / 2.0
+                CutR2 = CutterD / 2.0
 
-            NokosiRyo = CDbl(txtNokosi.Text)
-            If (NokosiRyo < 0.0) Then
-                If English Then
-                    MsgBox("Remainder is Minus Value. Input Plus Value.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("残し量に、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                NokosiRyo = CDbl(txtNokosi.Text)
+                If (NokosiRyo < 0.0) Then
+                    If English Then
+                        MsgBox("Remainder is Minus Value. Input Plus Value.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("残し量に、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    analysis = False
+                    Exit Function
                 End If
-                analysis = False
-                Exit Function
-            End If
 
-            Corner = CDbl(txtCornerR.Text)
-            If Corner <= 0 Then
-                If English Then
-                    MsgBox("Corner R is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("コーナーＲが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                Corner = CDbl(txtCornerR.Text)
+                If Corner <= 0 Then
+                    If English Then
+                        MsgBox("Corner R is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("コーナーＲが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    analysis = False
+                    Exit Function
                 End If
-                analysis = False
-                Exit Function
-            End If
 
-            LengX = CDbl(txtCLen.Text)
-            If LengX <= 0 Then
-                If English Then
-                    MsgBox("Length is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("面長さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                LengX = CDbl(txtCLen.Text)
+                If LengX <= 0 Then
+                    If English Then
+                        MsgBox("Length is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("面長さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    analysis = False
+                    Exit Function
                 End If
-                analysis = False
-                Exit Function
-            End If
 
-            LengZ = CDbl(txtDepth.Text)
-            If LengZ <= 0 Then
-                If English Then
-                    MsgBox("Depth is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("深さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                LengZ = CDbl(txtDepth.Text)
+                If LengZ <= 0 Then
+                    If English Then
+                        MsgBox("Depth is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("深さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    Exit Do
                 End If
+
+                RapidXplus = CDbl(txtXNige.Text)
+                If (RapidXplus < 0.0) Then
+                    If English Then
+                        MsgBox("X Distance from Material is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("Ｘ軸逃がし量が入っていないか、マイナス値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    analysis = False
+                    Exit Function
+                End If
+
+                RapidZ = CDbl(txtZrapid.Text)
+                If (RapidZ <= 0.0) Then
+                    If English Then
+                        MsgBox("Rapid Move Z Height is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("早送り高さ＞０ で入力してください。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    analysis = False
+                    Exit Function
+                End If
+
+                Feed = CInt(txtFeed.Text)
+                Speed = CInt(txtSpeed.Text)
+                If (Feed <= 0) Or (Speed <= 0) Then
+                    If English Then
+                        MsgBox("Feed Rate or Spindle Speed is Zero, or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("送り速度、または回転数が、０かマイナスです。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    analysis = False
+                    Exit Function
+                End If
+
+                StartY = CDbl(txtYstart.Text)
+                EndY = CDbl(txtYend.Text)
+
+                Xkirikomi = CDbl(txtMiniHaba.Text)
+                XMaxkiri = CDbl(txtMaxHaba.Text)
+                ' The standard width must be below the maximum. The pass-count logic adds a pass only
+                ' when the even split exceeds the maximum.
+                If Xkirikomi <= 0 Or Xkirikomi >= XMaxkiri Then
+                    If English Then
+                        MsgBox("Input  0 < Standard Cutting Width < Limit Cutting Width", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("０＜標準切削幅＜最大切削幅　で入力してください。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    analysis = False
+                    Exit Function
+                End If
+
+                Zkirikomi = CDbl(txtZkirikomi.Text)
+                If (Zkirikomi <= 0.0) Then
+                    If English Then
+                        MsgBox("Z Down Value is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("Ｚ切り込み量が、０かマイナスです。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    analysis = False
+                    Exit Function
+                End If
+                If RdoBtn1way.Checked Then
+                    way = 1
+                Else
+                    way = 2
+                End If
+                If RdoBtnYes.Checked Then
+                    G92 = 1
+                Else
+                    G92 = 0
+                End If
+                AngR = AngD * PI / 180
+
+                TanG = Math.Tan(AngR)
+                SinG = Math.Sin(AngR)
+                CosG = Math.Cos(AngR)
+                ' Length is the base value: the LostFocus handlers derive depth from angle, or angle
+                ' from depth. If the length is edited afterwards, the three values disagree. Example:
+                ' length 5 at 45 deg gives depth 5.00000, and changing the length to 6 makes |6 - 5| >
+                ' 0.01.
+                If Math.Abs(TanG * LengX - LengZ) > 0.01 Then   'LengXを変えただけ 最後に角度を入れた場合
+                    If English Then
+                        MsgBox("Relation of Length,Angle,Depth is broken. Because Length is changed last." & vbCrLf _
+                               & "Input Angle or Depth Once more.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("長さ、角度、深さの関係が壊れています。後から、基準となる長さを変更しました。" & vbCrLf _
+                               & "角度または深さを入れ直して下さい。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+
+                    analysis = False
+                    Exit Function
+                End If
+
+                ' Z steps are taken from the depth, so a single step larger than the whole depth is
+                ' refused.
+                If Zkirikomi > LengZ Then
+                    If English Then
+                        MsgBox("Z Down Value is greater than Depth.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("Ｚ切り込み量が深さより大きいです。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    analysis = False
+                    Exit Function
+                End If
+
+                ' The paths are built only after all checks pass, so the preview, time and existence
+                ' checks use the folder and names just validated.
+                FilePath = txtDir.Text & "\" & txtFile.Text
+                FilePath2 = txtDir.Text & "\" & txtFile2.Text
+                Kozai = New Box(-LengX - 20.0, StartY, 0.0, EndY)
+                analysis = True
                 Exit Do
-            End If
-
-            RapidXplus = CDbl(txtXNige.Text)
-            If (RapidXplus < 0.0) Then
-                If English Then
-                    MsgBox("X Distance from Material is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("Ｘ軸逃がし量が入っていないか、マイナス値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
-                End If
-                analysis = False
-                Exit Function
-            End If
-
-            RapidZ = CDbl(txtZrapid.Text)
-            If (RapidZ <= 0.0) Then
-                If English Then
-                    MsgBox("Rapid Move Z Height is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("早送り高さ＞０ で入力してください。", MsgBoxStyle.OkOnly, "エラー！")
-                End If
-                analysis = False
-                Exit Function
-            End If
-
-            Feed = CInt(txtFeed.Text)
-            Speed = CInt(txtSpeed.Text)
-            If (Feed <= 0) Or (Speed <= 0) Then
-                If English Then
-                    MsgBox("Feed Rate or Spindle Speed is Zero, or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("送り速度、または回転数が、０かマイナスです。", MsgBoxStyle.OkOnly, "エラー！")
-                End If
-                analysis = False
-                Exit Function
-            End If
-
-            StartY = CDbl(txtYstart.Text)
-            EndY = CDbl(txtYend.Text)
-
-            Xkirikomi = CDbl(txtMiniHaba.Text)
-            XMaxkiri = CDbl(txtMaxHaba.Text)
-            ' The standard width must be below the maximum. The pass-count logic adds a pass only
-            ' when the even split exceeds the maximum.
-            If Xkirikomi <= 0 Or Xkirikomi >= XMaxkiri Then
-                If English Then
-                    MsgBox("Input  0 < Standard Cutting Width < Limit Cutting Width", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("０＜標準切削幅＜最大切削幅　で入力してください。", MsgBoxStyle.OkOnly, "エラー！")
-                End If
-                analysis = False
-                Exit Function
-            End If
-
-            Zkirikomi = CDbl(txtZkirikomi.Text)
-            If (Zkirikomi <= 0.0) Then
-                If English Then
-                    MsgBox("Z Down Value is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("Ｚ切り込み量が、０かマイナスです。", MsgBoxStyle.OkOnly, "エラー！")
-                End If
-                analysis = False
-                Exit Function
-            End If
-            If RdoBtn1way.Checked Then
-                way = 1
-            Else
-                way = 2
-            End If
-            If RdoBtnYes.Checked Then
-                G92 = 1
-            Else
-                G92 = 0
-            End If
-            AngR = AngD * PI / 180
-
-            TanG = Math.Tan(AngR)
-            SinG = Math.Sin(AngR)
-            CosG = Math.Cos(AngR)
-            ' Length is the base value: the LostFocus handlers derive depth from angle, or angle
-            ' from depth. If the length is edited afterwards, the three values disagree. Example:
-            ' length 5 at 45 deg gives depth 5.00000, and changing the length to 6 makes |6 - 5| >
-            ' 0.01.
-            If Math.Abs(TanG * LengX - LengZ) > 0.01 Then   'LengXを変えただけ 最後に角度を入れた場合
-                If English Then
-                    MsgBox("Relation of Length,Angle,Depth is broken. Because Length is changed last." & vbCrLf _
-                           & "Input Angle or Depth Once more.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("長さ、角度、深さの関係が壊れています。後から、基準となる長さを変更しました。" & vbCrLf _
-                           & "角度または深さを入れ直して下さい。", MsgBoxStyle.OkOnly, "エラー！")
-                End If
-
-                analysis = False
-                Exit Function
-            End If
-
-            ' Z steps are taken from the depth, so a single step larger than the whole depth is
-            ' refused.
-            If Zkirikomi > LengZ Then
-                If English Then
-                    MsgBox("Z Down Value is greater than Depth.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("Ｚ切り込み量が深さより大きいです。", MsgBoxStyle.OkOnly, "エラー！")
-                End If
-                analysis = False
-                Exit Function
-            End If
-
-            ' The paths are built only after all checks pass, so the preview, time and existence
-            ' checks use the folder and names just validated.
-            FilePath = txtDir.Text & "\" & txtFile.Text
-            FilePath2 = txtDir.Text & "\" & txtFile2.Text
-            Kozai = New Box(-LengX - 20.0, StartY, 0.0, EndY)
-            analysis = True
-            Exit Do
-        Loop
+            Loop
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            analysis = False
+        End Try
     End Function
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click
         Try
@@ -735,39 +740,43 @@ Public Class FormRadius
     ''' </summary>
     Private Sub txtAngle_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
                                                                 txtAngle.LostFocus
-        If txtAngle.Text <> "" Then
-            If txtCLen.Text = "" Then
-                If English Then
-                    MessageBox.Show("First Input Length.", "Confirmation")
-                Else
-                    MessageBox.Show("面長さを基準にしています。先に面長さを入力して下さい。", "確認")
+        Try
+            If txtAngle.Text <> "" Then
+                If txtCLen.Text = "" Then
+                    If English Then
+                        MessageBox.Show("First Input Length.", "Confirmation")
+                    Else
+                        MessageBox.Show("面長さを基準にしています。先に面長さを入力して下さい。", "確認")
+                    End If
+                    Exit Sub
                 End If
-                Exit Sub
-            End If
-            LengX = CDbl(txtCLen.Text)
-            If LengX <= 0 Then
-                If English Then
-                    MsgBox("Length is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("面長さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                LengX = CDbl(txtCLen.Text)
+                If LengX <= 0 Then
+                    If English Then
+                        MsgBox("Length is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("面長さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    Exit Sub
                 End If
-                Exit Sub
-            End If
 
-            AngD = CDbl(txtAngle.Text)
-            If (AngD <= 0.0 Or AngD >= 90.0) Then
-                If English Then
-                    MsgBox("Input Angle while 0 < Angle < 90 degrees.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("角度は０＜角度＜９０度　の範囲で入力して下さい。", MsgBoxStyle.OkOnly, "エラー！")
+                AngD = CDbl(txtAngle.Text)
+                If (AngD <= 0.0 Or AngD >= 90.0) Then
+                    If English Then
+                        MsgBox("Input Angle while 0 < Angle < 90 degrees.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("角度は０＜角度＜９０度　の範囲で入力して下さい。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    Exit Sub
                 End If
-                Exit Sub
-            End If
 
-            AngR = AngD * PI / 180
-            LengZ = Math.Tan(AngR) * LengX
-            txtDepth.Text = Format(LengZ, "0.00000")
-        End If
+                AngR = AngD * PI / 180
+                LengZ = Math.Tan(AngR) * LengX
+                txtDepth.Text = Format(LengZ, "0.00000")
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     ''' <summary>
@@ -776,40 +785,44 @@ Public Class FormRadius
     ''' </summary>
     Private Sub txtDepth_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
                                                                 txtDepth.LostFocus
-        If txtDepth.Text <> "" Then
-            If txtCLen.Text = "" Then
-                If English Then
-                    MessageBox.Show("First Input Length.", "Confirmation")
-                Else
-                    MessageBox.Show("面長さを基準にしています。先に面長さを入力して下さい。", "確認")
+        Try
+            If txtDepth.Text <> "" Then
+                If txtCLen.Text = "" Then
+                    If English Then
+                        MessageBox.Show("First Input Length.", "Confirmation")
+                    Else
+                        MessageBox.Show("面長さを基準にしています。先に面長さを入力して下さい。", "確認")
+                    End If
+                    Exit Sub
                 End If
-                Exit Sub
-            End If
-            LengX = CDbl(txtCLen.Text)
-            If LengX <= 0 Then
-                If English Then
-                    MsgBox("Length is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("面長さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                LengX = CDbl(txtCLen.Text)
+                If LengX <= 0 Then
+                    If English Then
+                        MsgBox("Length is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("面長さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    Exit Sub
                 End If
-                Exit Sub
-            End If
 
-            LengZ = CDbl(txtDepth.Text)
-            If LengZ <= 0 Then
-                If English Then
-                    MsgBox("Depth is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
-                Else
-                    MsgBox("深さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                LengZ = CDbl(txtDepth.Text)
+                If LengZ <= 0 Then
+                    If English Then
+                        MsgBox("Depth is 0 or Minus Value.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("深さが入っていないか、マイナスの値が入っています。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    Exit Sub
                 End If
-                Exit Sub
+
+                AngR = Math.Atan2(LengZ, LengX)
+                AngD = AngR * 180 / PI
+
+                txtAngle.Text = Format(AngD, "0.00000")
             End If
-
-            AngR = Math.Atan2(LengZ, LengX)
-            AngD = AngR * 180 / PI
-
-            txtAngle.Text = Format(AngD, "0.00000")
-        End If
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Sub btnEditC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditC.Click

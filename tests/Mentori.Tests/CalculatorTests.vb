@@ -20,12 +20,16 @@ Public Class CalculatorTests
     End Function
 
     <Theory, MemberData(NameOf(All))>
-    Public Sub EmptyFieldShowsItsMessageAndWritesNothing(name As String)
+    Public Sub EmptyOrNonNumericFieldShowsItsMessageAndWritesNothing(name As String)
         Dim f As Form = Open(name, dir)
         Field(f, "txtDia").Text = ""
         Dim msgs = Click(Button(f, "btnExe"))
+        Field(f, "txtDia").Text = "10"
+        Field(f, "txtYend").Text = "abc"
+        Dim notNumber = {"btnExe", "BtnDisp", "BtnDispCheck", "BtnTimeA"}.Select(Function(b) Click(Button(f, b))).ToList()
         f.Close()
         Assert.Equal({"空白の項目があります。空白を埋めてください。"}, msgs)
+        Assert.All(notNumber, Sub(m) Assert.Equal({"Conversion from string ""abc"" to type 'Double' is not valid."}, m))
         Assert.Empty(Directory.GetFiles(dir))
     End Sub
 
@@ -160,6 +164,9 @@ Public Class CalculatorTests
         Field(f, "txtAngle").Text = "30"
         Assert.Equal({"面長さを基準にしています。先に面長さを入力して下さい。"}, leave("txtAngle"))
         Assert.Equal("5", Field(f, "txtDepth").Text)
+        Field(f, "txtCLen").Text = "abc"
+        Assert.Equal(1, leave("txtAngle").Count)
+        Assert.Equal(1, leave("txtDepth").Count)
         f.Close()
     End Sub
 

@@ -83,6 +83,13 @@ Public Class GraphTests
                     Dim mouse = Sub(name As String, x As Integer, y As Integer) GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).
                                     Invoke(pb, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
                     Dim scal0 As Double = DispModule.Scal
+                    ' A drag under 10 px, then a click: neither zooms.
+                    mouse("OnMouseDown", 100, 100)
+                    mouse("OnMouseMove", 105, 105)
+                    mouse("OnMouseUp", 105, 105)
+                    mouse("OnMouseDown", 300, 250)
+                    mouse("OnMouseUp", 300, 250)
+                    Assert.Equal(scal0, DispModule.Scal)
                     ' The world point at the middle of the box (100, 100) to (300, 250).
                     Dim wx As Double = (200 - DispModule.xp) / scal0
                     Dim wy As Double = (DispModule.yp - 175) / scal0

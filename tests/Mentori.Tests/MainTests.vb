@@ -107,6 +107,33 @@ Public Class MainTests
         f.Close()
     End Sub
 
+    <Fact>
+    Public Sub SecondCopyIsRefusedAndSavesNothing()
+        Dim msgs As List(Of String) = Nothing
+        ' This thread holds the name, as the copy already running does.
+        Using running As New Threading.Mutex(False, "Mentori")
+            Try
+                running.WaitOne()
+            Catch ex As Threading.AbandonedMutexException
+            End Try
+            Dim second As New Threading.Thread(Sub()
+                                                   ' A copy just started, in the program's folder, has read no settings.
+                                                   Mentori.CommonModule.Curdr = Application.StartupPath
+                                                   Mentori.CommonModule.UseEditor = Nothing
+                                                   Dim f As Mentori.FormMain = Nothing
+                                                   msgs = Answered(Sub() f = Started())
+                                                   ' Mono still lists a form closed in its Load among the open forms.
+                                                   GetType(FormCollection).GetMethod("Remove", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Application.OpenForms, {f})
+                                               End Sub)
+            second.SetApartmentState(Threading.ApartmentState.STA)
+            second.Start()
+            second.Join()
+            running.ReleaseMutex()
+        End Using
+        Assert.Equal({"すでにアプリケーションが起動しています。"}, msgs)
+        Assert.Equal(six, File.ReadAllLines(parameter))
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Mentori.CommonModule.English = False
         File.Delete(language)
