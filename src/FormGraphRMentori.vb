@@ -22,7 +22,7 @@ Public Class FormGraphRMentori
     Private Pos1 As Point
     Private Pos2 As Point
     '
-    Private Sub FormGraphMentori_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormGraphRMentori_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Screen Initialization
         icl = True
         ictr = True
@@ -109,8 +109,8 @@ Public Class FormGraphRMentori
         End Try
     End Sub
     Protected Overridable Sub plotKozai()             'Draw
-        Dim ss As Object = New Line
-        Dim ee As Object = New Line
+        Dim ss As Line
+        Dim ee As Line
         Dim arrx(3) As Double
         Dim arry(3) As Double
         Dim carPol(4) As Pnt3D
@@ -229,7 +229,7 @@ Public Class FormGraphRMentori
     Protected Sub plotBox()
         Dim currnt(4) As Line
         'Initialization
-        myPen.color = Color.White
+        myPen.Color = Color.White
 
         Kozai.Get4Line(currnt)
         GoLinL(currnt(1), 0, 0)
@@ -244,7 +244,7 @@ Public Class FormGraphRMentori
         Dim rec As String
         Dim cd As Integer
         Dim ii As Integer
-        Dim isk As String
+        Dim field As String
         Dim dta(10) As Double
         Dim arc(3) As Double
 
@@ -252,10 +252,10 @@ Public Class FormGraphRMentori
         ' File10 holds pairs of lines: a code line, then a line of numbers separated by single
         ' spaces. End of file or code -9999 ends the read; unknown codes are skipped.
         Ssr = New StreamReader(Curdr & "\File10")
-        myPen.color = Color.Cyan
-        myPen.width = 1
-        myPenD.color = Color.Yellow
-        myPenD.width = 1
+        myPen.Color = Color.Cyan
+        myPen.Width = 1
+        myPenD.Color = Color.Yellow
+        myPenD.Width = 1
         Do
             rec = Ssr.ReadLine
             If rec Is Nothing Then
@@ -266,14 +266,14 @@ Public Class FormGraphRMentori
                 Exit Do 'END
             End If
             rec = Ssr.ReadLine 'SUUZI
-            Dim itmp() As String
-            itmp = rec.Split(" "c)
+            Dim fields() As String
+            fields = rec.Split(" "c)
             ' Values go into dta from index 1, so a record may hold at most 10 numbers. Slots past
             ' the last value keep the previous record's numbers.
             ii = 0
-            For Each isk In itmp
+            For Each field In fields
                 ii = ii + 1
-                dta(ii) = CDbl(isk)
+                dta(ii) = CDbl(field)
             Next
             '
 
@@ -524,13 +524,13 @@ Public Class FormGraphRMentori
             Dim mx, my As Integer
             mx = CInt(Pwidth / 2.0)
             my = CInt(Pheight / 2.0)
-            Dim dix As Double = Math.Abs(CDbl(Pos2.X - Pos1.X)) / CDbl(Pwidth)
-            Dim diy As Double = Math.Abs(CDbl(Pos2.Y - Pos1.Y)) / CDbl(Pheight)
-            Dim tmp As Double
+            Dim dix As Double = Math.Abs(Pos2.X - Pos1.X) / Pwidth
+            Dim diy As Double = Math.Abs(Pos2.Y - Pos1.Y) / Pheight
+            Dim ratio As Double
             If dix > diy Then
-                tmp = dix
+                ratio = dix
             Else
-                tmp = diy
+                ratio = diy
             End If
             ' OLD center (Pixel)
             Dim ovx, ovy As Double
@@ -540,7 +540,7 @@ Public Class FormGraphRMentori
             ' Pixel y grows downward while world y grows upward, hence yp minus the pixel value.
             ovy = (yp - ovy) / Scal
             '
-            Scal = Scal / tmp
+            Scal = Scal / ratio
             'New origin = updtX+mx
             xp = mx - ovx * Scal
             yp = my + ovy * Scal
