@@ -193,10 +193,10 @@ Public Class FormRBall
         End Try
     End Function
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click
-        Dim Xx As Double, Yy As Double
-        Dim sss As Integer
+        Dim Zpos As Double, Xpos As Double
+        Dim YDir As Integer
 
-        Dim SS2 As System.IO.StreamWriter
+        Dim sw As System.IO.StreamWriter
 
         Try
             If analysis() = False Then
@@ -222,7 +222,7 @@ Public Class FormRBall
             Dim Kr As Double
 
             Dim Sheet As Integer
-            SS2 = New System.IO.StreamWriter(FilePath)
+            sw = New System.IO.StreamWriter(FilePath)
 
             ' The ball centre stays this far outside the finished surface, so Kr is the radius of
             ' the centre path around the round.
@@ -232,63 +232,62 @@ Public Class FormRBall
             ' its first pass is already one step around the round.
             y1 = 1.0#
             x1 = 0.0#
-            sss = 1
+            YDir = 1
 
-            SS2.WriteLine("%")
-            SS2.WriteLine("(" & Format(UpRad, "0.00") & " R ANY ANGLE CHAMFER BALL)")
-            SS2.WriteLine("(CHAMFER LENGTH " & Format(LengX, "0.000") & "  ANGLE " & Format(AngD, "0.000") & "  DEPTH " & Format(LengZ, "0.000") & ")")
-            SS2.WriteLine("(BALL " & Format(CutterD, "0.00") & " PAI " & Format(NokosiRyo, "0.00") & " REMAINDER)")
-            SS2.WriteLine("(SURFACE INTERVAL " & Format(Zkirikomi, "0.00") & ")")
-            SS2.WriteLine("(Y START " & Format(StartY, "0.00") & "  Y END " & Format(EndY, "0.00") & ")")
+            sw.WriteLine("%")
+            sw.WriteLine("(" & Format(UpRad, "0.00") & " R ANY ANGLE CHAMFER BALL)")
+            sw.WriteLine("(CHAMFER LENGTH " & Format(LengX, "0.000") & "  ANGLE " & Format(AngD, "0.000") & "  DEPTH " & Format(LengZ, "0.000") & ")")
+            sw.WriteLine("(BALL " & Format(CutterD, "0.00") & " PAI " & Format(NokosiRyo, "0.00") & " REMAINDER)")
+            sw.WriteLine("(SURFACE INTERVAL " & Format(Zkirikomi, "0.00") & ")")
+            sw.WriteLine("(Y START " & Format(StartY, "0.00") & "  Y END " & Format(EndY, "0.00") & ")")
             ' With G92 the current position becomes X0 Y0 at the rapid height. Without it the
             ' program moves there in the existing work coordinates.
             If G92 = 1 Then
-                SS2.WriteLine("G90G92X0Y0Z" & Format(RapidZ, "0.000"))
+                sw.WriteLine("G90G92X0Y0Z" & Format(RapidZ, "0.000"))
             Else
-                SS2.WriteLine("G90G00Z" & Format(RapidZ, "0.000"))
-                SS2.WriteLine("G00X0Y0")
+                sw.WriteLine("G90G00Z" & Format(RapidZ, "0.000"))
+                sw.WriteLine("G00X0Y0")
             End If
-            SS2.WriteLine("S" & Format(Speed, "0"))
-            SS2.WriteLine("F" & Format(Feed, "0"))
-            SS2.WriteLine("M03")
+            sw.WriteLine("S" & Format(Speed, "0"))
+            sw.WriteLine("F" & Format(Feed, "0"))
+            sw.WriteLine("M03")
 
             For Sheet = 1 To Nnx
                 ' Rotates the unit vector (x1, y1) by one step angle. After Sheet k it points at k
                 ' * AngR from the vertical, and after Nnx steps it reaches the full chamfer angle.
                 y2 = (y1 * CosG - x1 * SinG)
                 x2 = (x1 * CosG + y1 * SinG)
-                ' The names are swapped: Yy is written as the X word and Xx as the Z word. Kr is
-                ' the round radius plus the ball radius plus the remainder. Subtracting CutR2
+                ' Kr is the round radius plus the ball radius plus the remainder. Subtracting CutR2
                 ' gives the ball tip height rather than the ball centre height.
-                Yy = Kr * x2 - LengX - DDx
-                Xx = (Kr * y2 - UpRad - CutR2)
+                Xpos = Kr * x2 - LengX - DDx
+                Zpos = (Kr * y2 - UpRad - CutR2)
 
                 ' In one-way mode every pass rapids to 10 above the cut, feeds down, cuts from
                 ' StartY to EndY and retracts to the rapid height.
                 If way = 1 Then
-                    SS2.WriteLine("G00X" & Format(Yy, "0.000") & "Y" & Format(StartY, "0.000"))
-                    SS2.WriteLine("G00Z" & Format(Xx + 10.0#, "0.000"))
-                    SS2.WriteLine("G01Z" & Format(Xx, "0.000"))
-                    SS2.WriteLine("G01Y" & Format(EndY, "0.000"))
-                    SS2.WriteLine("G00Z" & Format(RapidZ, "0.000"))
+                    sw.WriteLine("G00X" & Format(Xpos, "0.000") & "Y" & Format(StartY, "0.000"))
+                    sw.WriteLine("G00Z" & Format(Zpos + 10.0#, "0.000"))
+                    sw.WriteLine("G01Z" & Format(Zpos, "0.000"))
+                    sw.WriteLine("G01Y" & Format(EndY, "0.000"))
+                    sw.WriteLine("G00Z" & Format(RapidZ, "0.000"))
                 Else
                     ' In two-way mode only the first pass plunges. Later passes step diagonally in
                     ' X and Z at the current Y end, then cut back.
                     If Sheet = 1 Then
-                        SS2.WriteLine("G00X" & Format(Yy, "0.000") & "Y" & Format(StartY, "0.000"))
-                        SS2.WriteLine("G00Z" & Format(Xx + 10.0#, "0.000"))
-                        SS2.WriteLine("G01Z" & Format(Xx, "0.000"))
+                        sw.WriteLine("G00X" & Format(Xpos, "0.000") & "Y" & Format(StartY, "0.000"))
+                        sw.WriteLine("G00Z" & Format(Zpos + 10.0#, "0.000"))
+                        sw.WriteLine("G01Z" & Format(Zpos, "0.000"))
                     Else
-                        SS2.WriteLine("G01X" & Format(Yy, "0.000") & "Z" & Format(Xx, "0.000"))
+                        sw.WriteLine("G01X" & Format(Xpos, "0.000") & "Z" & Format(Zpos, "0.000"))
                     End If
-                    ' sss flips sign each pass, so odd passes run toward EndY and even passes
+                    ' YDir flips sign each pass, so odd passes run toward EndY and even passes
                     ' toward StartY.
-                    If sss > 0.0# Then
-                        SS2.WriteLine("G01Y" & Format(EndY, "0.000"))
+                    If YDir > 0.0# Then
+                        sw.WriteLine("G01Y" & Format(EndY, "0.000"))
                     Else
-                        SS2.WriteLine("G01Y" & Format(StartY, "0.000"))
+                        sw.WriteLine("G01Y" & Format(StartY, "0.000"))
                     End If
-                    sss = sss * -1.0#
+                    YDir = YDir * -1.0#
                 End If
                 y1 = y2
                 x1 = x2
@@ -297,33 +296,33 @@ Public Class FormRBall
             ' Only two-way mode needs this retract, because one-way mode already retracts after
             ' every pass.
             If way = 2 Then
-                SS2.WriteLine("G00Z" & Format(RapidZ, "0.000"))
+                sw.WriteLine("G00Z" & Format(RapidZ, "0.000"))
             End If
-            SS2.WriteLine("G00X0Y0")
-            SS2.WriteLine("M05")
-            SS2.WriteLine("M02")
-            SS2.WriteLine("%")
-            SS2.Close()
+            sw.WriteLine("G00X0Y0")
+            sw.WriteLine("M05")
+            sw.WriteLine("M02")
+            sw.WriteLine("%")
+            sw.Close()
 
 
             ''' 確認用 チェック ファイル
-            SS2 = New System.IO.StreamWriter(FilePath2)
+            sw = New System.IO.StreamWriter(FilePath2)
 
-            SS2.WriteLine("%")
-            SS2.WriteLine("(CHECK " & Format(UpRad, "0.00") & " R ANY ANGLE CHAMFER BALL)")
-            SS2.WriteLine("(CHAMFER LENGTH " & Format(LengX, "0.000") & "  ANGLE " & Format(AngD, "0.000") & "  DEPTH " & Format(LengZ, "0.000") & ")")
-            SS2.WriteLine("(BALL " & Format(CutterD, "0.00") & " PAI " & Format(NokosiRyo, "0.00") & " REMAINDER)")
-            SS2.WriteLine("(SURFACE INTERVAL " & Format(Zkirikomi, "0.00") & ")")
-            SS2.WriteLine("(Y START " & Format(StartY, "0.00") & "  Y END " & Format(EndY, "0.00") & ")")
+            sw.WriteLine("%")
+            sw.WriteLine("(CHECK " & Format(UpRad, "0.00") & " R ANY ANGLE CHAMFER BALL)")
+            sw.WriteLine("(CHAMFER LENGTH " & Format(LengX, "0.000") & "  ANGLE " & Format(AngD, "0.000") & "  DEPTH " & Format(LengZ, "0.000") & ")")
+            sw.WriteLine("(BALL " & Format(CutterD, "0.00") & " PAI " & Format(NokosiRyo, "0.00") & " REMAINDER)")
+            sw.WriteLine("(SURFACE INTERVAL " & Format(Zkirikomi, "0.00") & ")")
+            sw.WriteLine("(Y START " & Format(StartY, "0.00") & "  Y END " & Format(EndY, "0.00") & ")")
             If G92 = 1 Then
-                SS2.WriteLine("G90G92X0Y0Z" & Format(RapidZ, "0.000"))
+                sw.WriteLine("G90G92X0Y0Z" & Format(RapidZ, "0.000"))
             Else
-                SS2.WriteLine("G90G00Z" & Format(RapidZ, "0.000"))
-                SS2.WriteLine("G00X0Y0")
+                sw.WriteLine("G90G00Z" & Format(RapidZ, "0.000"))
+                sw.WriteLine("G00X0Y0")
             End If
-            SS2.WriteLine("S" & Format(Speed, "0"))
-            SS2.WriteLine("F" & Format(Feed, "0"))
-            SS2.WriteLine("M03")
+            sw.WriteLine("S" & Format(Speed, "0"))
+            sw.WriteLine("F" & Format(Feed, "0"))
+            sw.WriteLine("M03")
             y1 = 1.0#
             x1 = 0.0#
             For Sheet = 0 To Nnx
@@ -331,37 +330,37 @@ Public Class FormRBall
                 ' UpRad - CutR2 reduces to the remainder. It cuts the top line once, returns to
                 ' StartY and plunges again, then traces the whole arc in X and Z at StartY.
                 If Sheet = 0 Then
-                    Yy = -LengX
-                    Xx = Kr - UpRad - CutR2
-                    SS2.WriteLine("G00X" & Format(Yy, "0.000") & "Y" & Format(StartY, "0.000"))
-                    SS2.WriteLine("G00Z" & Format(Xx + 10.0#, "0.000"))
-                    SS2.WriteLine("G01Z" & Format(Xx, "0.000"))
-                    SS2.WriteLine("G01Y" & Format(EndY, "0.000"))
-                    SS2.WriteLine("G00Z" & Format(RapidZ, "0.000"))
-                    SS2.WriteLine("G00Y" & Format(StartY, "0.000"))
-                    SS2.WriteLine("G00Z" & Format(Xx + 10.0#, "0.000"))
-                    SS2.WriteLine("G01Z" & Format(Xx, "0.000"))
+                    Xpos = -LengX
+                    Zpos = Kr - UpRad - CutR2
+                    sw.WriteLine("G00X" & Format(Xpos, "0.000") & "Y" & Format(StartY, "0.000"))
+                    sw.WriteLine("G00Z" & Format(Zpos + 10.0#, "0.000"))
+                    sw.WriteLine("G01Z" & Format(Zpos, "0.000"))
+                    sw.WriteLine("G01Y" & Format(EndY, "0.000"))
+                    sw.WriteLine("G00Z" & Format(RapidZ, "0.000"))
+                    sw.WriteLine("G00Y" & Format(StartY, "0.000"))
+                    sw.WriteLine("G00Z" & Format(Zpos + 10.0#, "0.000"))
+                    sw.WriteLine("G01Z" & Format(Zpos, "0.000"))
                 Else
                     ' This is the same rotation and offset as the main program, so the check
                     ' profile follows the same points.
                     y2 = (y1 * CosG - x1 * SinG)
                     x2 = (x1 * CosG + y1 * SinG)
-                    Yy = Kr * x2 - LengX - DDx
-                    Xx = (Kr * y2 - UpRad - CutR2)
+                    Xpos = Kr * x2 - LengX - DDx
+                    Zpos = (Kr * y2 - UpRad - CutR2)
                     y1 = y2
                     x1 = x2
-                    SS2.WriteLine("G01X" & Format(Yy, "0.000") & "Z" & Format(Xx, "0.000"))
+                    sw.WriteLine("G01X" & Format(Xpos, "0.000") & "Z" & Format(Zpos, "0.000"))
 
                 End If
             Next Sheet
-            SS2.WriteLine("M01")
-            SS2.WriteLine("M03")
-            SS2.WriteLine("G00Z" & Format(RapidZ, "0.000"))
-            SS2.WriteLine("G00X0Y0")
-            SS2.WriteLine("M05")
-            SS2.WriteLine("M02")
-            SS2.WriteLine("%")
-            SS2.Close()
+            sw.WriteLine("M01")
+            sw.WriteLine("M03")
+            sw.WriteLine("G00Z" & Format(RapidZ, "0.000"))
+            sw.WriteLine("G00X0Y0")
+            sw.WriteLine("M05")
+            sw.WriteLine("M02")
+            sw.WriteLine("%")
+            sw.Close()
 
             If English Then
                 MessageBox.Show("finished!", "Confirmation")
@@ -391,42 +390,42 @@ Public Class FormRBall
     ''' folder, two file names, the G92 flag, then the direction.
     ''' </summary>
     Private Sub FormRBall_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        Dim SSS As System.IO.StreamWriter
+        Dim sw As System.IO.StreamWriter
         RBallFlag = False
         Try
-            SSS = New System.IO.StreamWriter(Curdr & "\RMentoriB.ini")
-            SSS.WriteLine(txtDia.Text)
-            SSS.WriteLine(txtFeed.Text)
-            SSS.WriteLine(txtSpeed.Text)
-            SSS.WriteLine(txtZkirikomi.Text)
-            SSS.WriteLine(txtNokosi.Text)
-            SSS.WriteLine(txtZrapid.Text)
-            SSS.WriteLine(txtCLen.Text)
-            SSS.WriteLine(txtAngle.Text)
-            SSS.WriteLine(txtDepth.Text)
-            SSS.WriteLine(txtYstart.Text)
-            SSS.WriteLine(txtYend.Text)
-            SSS.WriteLine(txtRad.Text)
+            sw = New System.IO.StreamWriter(Curdr & "\RMentoriB.ini")
+            sw.WriteLine(txtDia.Text)
+            sw.WriteLine(txtFeed.Text)
+            sw.WriteLine(txtSpeed.Text)
+            sw.WriteLine(txtZkirikomi.Text)
+            sw.WriteLine(txtNokosi.Text)
+            sw.WriteLine(txtZrapid.Text)
+            sw.WriteLine(txtCLen.Text)
+            sw.WriteLine(txtAngle.Text)
+            sw.WriteLine(txtDepth.Text)
+            sw.WriteLine(txtYstart.Text)
+            sw.WriteLine(txtYend.Text)
+            sw.WriteLine(txtRad.Text)
 
-            SSS.WriteLine(txtDir.Text)
-            SSS.WriteLine(txtFile.Text)
-            SSS.WriteLine(txtFile2.Text)
+            sw.WriteLine(txtDir.Text)
+            sw.WriteLine(txtFile.Text)
+            sw.WriteLine(txtFile2.Text)
 
             ' G92 is stored as 1 or 0 and the direction as 1 (one way) or 2 (two way), which are
             ' the values Load tests against.
             If RdoBtnYes.Checked Then
-                SSS.WriteLine("1")
+                sw.WriteLine("1")
             Else
-                SSS.WriteLine("0")
+                sw.WriteLine("0")
             End If
 
             If RdoBtn1way.Checked Then
-                SSS.WriteLine("1")
+                sw.WriteLine("1")
             Else
-                SSS.WriteLine("2")
+                sw.WriteLine("2")
             End If
 
-            SSS.Close()
+            sw.Close()
         Catch ex As Exception
             If English Then
                 MsgBox(Curdr & "RMentoriB.ini file is can't Write." & vbCrLf & ex.Message, MsgBoxStyle.OkOnly, "Error!")
@@ -437,46 +436,46 @@ Public Class FormRBall
     End Sub
 
     Private Sub FormRBall_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim SSS As System.IO.StreamReader
+        Dim sr As System.IO.StreamReader
         ' Both ini files are read from and written to the executable's folder.
         Curdr = Application.StartupPath
         RBallFlag = True
         Try
             If System.IO.File.Exists(Curdr & "\RMentoriB.ini") Then
-                SSS = New System.IO.StreamReader(Curdr & "\RMentoriB.ini")
-                txtDia.Text = SSS.ReadLine
-                txtFeed.Text = SSS.ReadLine
-                txtSpeed.Text = SSS.ReadLine
-                txtZkirikomi.Text = SSS.ReadLine
-                txtNokosi.Text = SSS.ReadLine
-                txtZrapid.Text = SSS.ReadLine
-                txtCLen.Text = SSS.ReadLine
-                txtAngle.Text = SSS.ReadLine
-                txtDepth.Text = SSS.ReadLine
-                txtYstart.Text = SSS.ReadLine
-                txtYend.Text = SSS.ReadLine
-                txtRad.Text = SSS.ReadLine
+                sr = New System.IO.StreamReader(Curdr & "\RMentoriB.ini")
+                txtDia.Text = sr.ReadLine
+                txtFeed.Text = sr.ReadLine
+                txtSpeed.Text = sr.ReadLine
+                txtZkirikomi.Text = sr.ReadLine
+                txtNokosi.Text = sr.ReadLine
+                txtZrapid.Text = sr.ReadLine
+                txtCLen.Text = sr.ReadLine
+                txtAngle.Text = sr.ReadLine
+                txtDepth.Text = sr.ReadLine
+                txtYstart.Text = sr.ReadLine
+                txtYend.Text = sr.ReadLine
+                txtRad.Text = sr.ReadLine
 
-                txtDir.Text = SSS.ReadLine
-                txtFile.Text = SSS.ReadLine
-                txtFile2.Text = SSS.ReadLine
+                txtDir.Text = sr.ReadLine
+                txtFile.Text = sr.ReadLine
+                txtFile2.Text = sr.ReadLine
                 ' Any stored value other than 1 selects "No" for G92, and any value other than 1
                 ' selects two-way.
-                G92 = CInt(SSS.ReadLine)
+                G92 = CInt(sr.ReadLine)
                 If G92 = 1 Then
                     RdoBtnYes.Checked = True
                 Else
                     RdoBtnNo.Checked = True
                 End If
 
-                way = CInt(SSS.ReadLine) ''   1 = 一方向   2 = 往復
+                way = CInt(sr.ReadLine) ''   1 = 一方向   2 = 往復
                 If way = 1 Then
                     RdoBtn1way.Checked = True
                 Else
                     RdoBtn2way.Checked = True
                 End If
 
-                SSS.Close()
+                sr.Close()
             End If
 
             If English Then
@@ -742,19 +741,19 @@ Public Class FormRBall
         ' raises an index error, which the Catch reports as unreadable.
         Dim Record(20) As String
         Dim I As Integer
-        Dim SS As System.IO.StreamReader
+        Dim sr As System.IO.StreamReader
 
         Try
             If System.IO.File.Exists(Curdr & "\Mentori.ini") Then
-                SS = New System.IO.StreamReader(Curdr & "\Mentori.ini")
+                sr = New System.IO.StreamReader(Curdr & "\Mentori.ini")
                 I = 0
                 Do
-                    S = SS.ReadLine
+                    S = sr.ReadLine
                     If S Is Nothing Then Exit Do
                     I = I + 1
                     Record(I) = S
                 Loop While S IsNot Nothing
-                SS.Close()
+                sr.Close()
                 ' A count other than 20 only warns. Records that were not read stay Nothing.
                 If I <> 20 Then
                     MsgBox("データの数が違うので、確認が必要です。")
