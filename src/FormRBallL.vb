@@ -126,11 +126,11 @@ Public Class FormRBallL
             FilePath = txtDir.Text + "\" & txtFile.Text
             FilePath2 = txtDir.Text + "\" & txtFile2.Text
             AngR = AngD * Math.PI / 180.0
-            tanG = Math.Tan(AngR)
+            TanG = Math.Tan(AngR)
             ' The LostFocus handlers tie angle and depth to the length. If the length is edited
             ' afterwards, tan(angle) × length no longer matches the depth and the run stops here.
             ' Example: length 3 at 30 degrees needs depth 1.73205.
-            If Math.Abs(tanG * LengX - LengZ) > 0.01 Then
+            If Math.Abs(TanG * LengX - LengZ) > 0.01 Then
                 If English Then
                     Call MsgBox("Relation of Length,Angle,Depth is broken. Because Length is changed last." + vbCrLf + "Input Angle or Depth Once more.", , "Error!")
                 Else
@@ -158,11 +158,11 @@ Public Class FormRBallL
             ' than the arc still takes one step.
             Nnx = Math.Max(1, LAng / AngR)
             ' The step angle is taken back from Nnx, so the passes that count up to Nnx advance LAng /
-            ' Nnx each. sinG and cosG below are used by both writers in btnExe_Click.
+            ' Nnx each. SinG and CosG below are used by both writers in btnExe_Click.
             AngR = LAng / Nnx
-            tanG = Math.Tan(AngR)
-            sinG = Math.Sin(AngR)
-            cosG = Math.Cos(AngR)
+            TanG = Math.Tan(AngR)
+            SinG = Math.Sin(AngR)
+            CosG = Math.Cos(AngR)
             'グラフ作成に使うので、座標軸の位置は最大加工点からのマージンをとる
             Kozai = New Box(-(LengX + 40.0), StartY, 0.0, EndY)
 
@@ -192,10 +192,10 @@ Public Class FormRBallL
             End If
 
             Dim Xpos, Zpos, Lx, Lz, sinA, cosA, Xr2, Xr3 As Double
-            Dim X, Y As Integer
+            Dim Sheet As Integer
             ' This writer is created only after the overwrite prompt; an existing file at FilePath
             ' is replaced.
-            Dim sr As StreamWriter = New StreamWriter(FilePath)
+            Dim sw As StreamWriter = New StreamWriter(FilePath)
             '----------------------------------------------------------
             Xr2 = CutterD / 2.0 + NokosiRyo
             ' Xr2 is the ball radius plus the stock left. Adding UpRad gives the radius of the
@@ -204,37 +204,37 @@ Public Class FormRBallL
             Xr3 = UpRad + Xr2
             sinA = sinL
             cosA = cosL
-            Dim i As Integer = 1
+            Dim YDir As Integer = 1
 
-            sr.WriteLine("%")
-            sr.WriteLine("(LOWER " & Format(UpRad, "0.00") & " R ANY ANGLE CHAMFER BALL)")
-            sr.WriteLine("(CHAMFER LENGTH " & Format(LengX, "0.000") _
+            sw.WriteLine("%")
+            sw.WriteLine("(LOWER " & Format(UpRad, "0.00") & " R ANY ANGLE CHAMFER BALL)")
+            sw.WriteLine("(CHAMFER LENGTH " & Format(LengX, "0.000") _
                             & "  ANGLE " & Format(AngD, "0.000") & "  DEPTH " & Format(LengZ, "0.000") & ")")
-            sr.WriteLine("(BALL " & Format(CutterD, "0.00") & " PAI " _
+            sw.WriteLine("(BALL " & Format(CutterD, "0.00") & " PAI " _
                          & Format(NokosiRyo, "0.00") & " REMAINDER)")
-            sr.WriteLine("(SURFACE INTERVAL " & Format(Zkirikomi, "0.00") & ")")
-            sr.WriteLine("(Y START " & Format(StartY, "0.00") & "  Y END " & Format(EndY, "0.00") & ")")
+            sw.WriteLine("(SURFACE INTERVAL " & Format(Zkirikomi, "0.00") & ")")
+            sw.WriteLine("(Y START " & Format(StartY, "0.00") & "  Y END " & Format(EndY, "0.00") & ")")
 
             If G92 = 1 Then
                 ' G92 takes the current position as X0 Y0 with Z at the rapid height, so the tool
                 ' must stand there when the program starts.
-                sr.WriteLine("G90G92X0Y0Z" & Format(RapidZ, "0.000"))
+                sw.WriteLine("G90G92X0Y0Z" & Format(RapidZ, "0.000"))
             Else
                 ' Z rises to the rapid height before X and Y move.
-                sr.WriteLine("G90G00Z" & Format(RapidZ, "0.000"))
-                sr.WriteLine("G00X0Y0")
+                sw.WriteLine("G90G00Z" & Format(RapidZ, "0.000"))
+                sw.WriteLine("G00X0Y0")
             End If
-            sr.WriteLine("S" & Format(Speed, "0"))
-            sr.WriteLine("F" & Format(Feed, "0"))
-            sr.WriteLine("M03")
+            sw.WriteLine("S" & Format(Speed, "0"))
+            sw.WriteLine("F" & Format(Feed, "0"))
+            sw.WriteLine("M03")
 
             'サークルカットの計算
-            For Y = 1 To Nnx
+            For Sheet = 1 To Nnx
                 ' Angle-difference identities: Lx = sin(A - AngR) and Lz = cos(A - AngR), where A
                 ' starts at LAng. Each pass turns the ball centre AngR further round the fillet,
                 ' towards angle zero.
-                Lx = sinA * cosG - cosA * sinG
-                Lz = cosA * cosG + sinA * sinG
+                Lx = sinA * CosG - cosA * SinG
+                Lz = cosA * CosG + sinA * SinG
                 ' X is measured from the fillet centre, shifted back by UpRad.
                 Xpos = Xr3 * Lz - UpRad
                 ' Subtracting CutR2 moves Z from the ball centre down to its tip. LengZ and DDx
@@ -243,30 +243,30 @@ Public Class FormRBallL
                 If way = 1 Then
                     ' In one-way mode every pass starts at StartY. It rapids to 10 mm above the
                     ' cut, feeds down, cuts to EndY and retracts to RapidZ.
-                    sr.WriteLine("G00X" & Format(Xpos, "0.000") & "Y" & Format(StartY, "0.000"))
-                    sr.WriteLine("G00Z" & Format(Zpos + 10, "0.000"))
-                    sr.WriteLine("G01Z" & Format(Zpos, "0.000"))
-                    sr.WriteLine("G01Y" & Format(EndY, "0.000"))
-                    sr.WriteLine("G00Z" & Format(RapidZ, "0.000"))
+                    sw.WriteLine("G00X" & Format(Xpos, "0.000") & "Y" & Format(StartY, "0.000"))
+                    sw.WriteLine("G00Z" & Format(Zpos + 10, "0.000"))
+                    sw.WriteLine("G01Z" & Format(Zpos, "0.000"))
+                    sw.WriteLine("G01Y" & Format(EndY, "0.000"))
+                    sw.WriteLine("G00Z" & Format(RapidZ, "0.000"))
                 Else '往復の場合
                     ' In two-way mode only the first pass approaches from above. Later passes step
                     ' over in X and Z at the Y end where the last cut stopped, then cut back.
-                    If Y = 1 Then
-                        sr.WriteLine("G00X" & Format(Xpos, "0.000") & "Y" & Format(StartY, "0.000"))
-                        sr.WriteLine("G00Z" & Format(Zpos + 10, "0.000"))
-                        sr.WriteLine("G01Z" & Format(Zpos, "0.000"))
+                    If Sheet = 1 Then
+                        sw.WriteLine("G00X" & Format(Xpos, "0.000") & "Y" & Format(StartY, "0.000"))
+                        sw.WriteLine("G00Z" & Format(Zpos + 10, "0.000"))
+                        sw.WriteLine("G01Z" & Format(Zpos, "0.000"))
                     Else
-                        sr.WriteLine("G01X" & Format(Xpos, "0.000") & "Z" & Format(Zpos, "0.000"))
+                        sw.WriteLine("G01X" & Format(Xpos, "0.000") & "Z" & Format(Zpos, "0.000"))
                     End If
 
-                    ' i starts at 1 and flips each pass, so odd passes cut towards EndY and even
+                    ' YDir starts at 1 and flips each pass, so odd passes cut towards EndY and even
                     ' ones back to StartY.
-                    If i > 0 Then
-                        sr.WriteLine("G01Y" & Format(EndY, "0.000"))
+                    If YDir > 0 Then
+                        sw.WriteLine("G01Y" & Format(EndY, "0.000"))
                     Else
-                        sr.WriteLine("G01Y" & Format(StartY, "0.000"))
+                        sw.WriteLine("G01Y" & Format(StartY, "0.000"))
                     End If
-                    i = i * -1.0
+                    YDir = YDir * -1.0
                 End If
                 ' The rotated sin and cos become the start angle for the next pass, so these lines
                 ' must stay after both Xpos and Zpos are computed.
@@ -276,35 +276,35 @@ Public Class FormRBallL
 
             ' Two-way passes stay down between cuts, so the only retract comes after the loop.
             If way = 2 Then
-                sr.WriteLine("G00Z" & Format(RapidZ, "0.000"))
+                sw.WriteLine("G00Z" & Format(RapidZ, "0.000"))
             End If
-            sr.WriteLine("G00X0Y0")
-            sr.WriteLine("M05")
-            sr.WriteLine("M02")
-            sr.WriteLine("%")
-            sr.Close()
+            sw.WriteLine("G00X0Y0")
+            sw.WriteLine("M05")
+            sw.WriteLine("M02")
+            sw.WriteLine("%")
+            sw.Close()
 
             'チェック用
-            sr = New StreamWriter(FilePath2)
+            sw = New StreamWriter(FilePath2)
 
-            sr.WriteLine("%")
-            sr.WriteLine("(CHECK LOWER " & Format(UpRad, "0.00") & " R ANY ANGLE CHAMFER BALL)")
-            sr.WriteLine("(CHAMFER LENGTH " & Format(LengX, "0.000") _
+            sw.WriteLine("%")
+            sw.WriteLine("(CHECK LOWER " & Format(UpRad, "0.00") & " R ANY ANGLE CHAMFER BALL)")
+            sw.WriteLine("(CHAMFER LENGTH " & Format(LengX, "0.000") _
                             & "  ANGLE " & Format(AngD, "0.000") & "  DEPTH " & Format(LengZ, "0.000") & ")")
-            sr.WriteLine("(BALL " & Format(CutterD, "0.00") & " PAI " _
+            sw.WriteLine("(BALL " & Format(CutterD, "0.00") & " PAI " _
                          & Format(NokosiRyo, "0.00") & " REMAINDER)")
-            sr.WriteLine("(SURFACE INTERVAL " & Format(Zkirikomi, "0.00") & ")")
-            sr.WriteLine("(Y START " & Format(StartY, "0.00") & "  Y END " & Format(EndY, "0.00") & ")")
+            sw.WriteLine("(SURFACE INTERVAL " & Format(Zkirikomi, "0.00") & ")")
+            sw.WriteLine("(Y START " & Format(StartY, "0.00") & "  Y END " & Format(EndY, "0.00") & ")")
 
             If G92 = 1 Then
-                sr.WriteLine("G90G92X0Y0Z" & Format(RapidZ, "0.000"))
+                sw.WriteLine("G90G92X0Y0Z" & Format(RapidZ, "0.000"))
             Else
-                sr.WriteLine("G90G00Z" & Format(RapidZ, "0.000"))
-                sr.WriteLine("G00X0Y0")
+                sw.WriteLine("G90G00Z" & Format(RapidZ, "0.000"))
+                sw.WriteLine("G00X0Y0")
             End If
-            sr.WriteLine("S" & Format(Speed, "0"))
-            sr.WriteLine("F" & Format(Feed, "0"))
-            sr.WriteLine("M03")
+            sw.WriteLine("S" & Format(Speed, "0"))
+            sw.WriteLine("F" & Format(Feed, "0"))
+            sw.WriteLine("M03")
 
             ' These are reset to the start angle because the first loop left sinA and cosA at the
             ' end of the arc.
@@ -312,45 +312,45 @@ Public Class FormRBallL
             cosA = cosL
 
             'サークルカットの計算
-            For Y = 0 To Nnx
+            For Sheet = 0 To Nnx
                 ' The check program starts at the full angle LAng. It runs one straight pass along
                 ' Y, returns to StartY, then traces the fillet arc in X and Z at that Y, one point
                 ' per step.
-                If Y = 0 Then
+                If Sheet = 0 Then
                     Xpos = Xr3 * cosA - UpRad
                     Zpos = Xr3 * sinA - LengZ - DDx - CutR2
 
-                    sr.WriteLine("G00X" & Format(Xpos, "0.000") & "Y" & Format(StartY, "0.000"))
-                    sr.WriteLine("G00Z" & Format(Zpos + 10, "0.000"))
-                    sr.WriteLine("G01Z" & Format(Zpos, "0.000"))
-                    sr.WriteLine("G01Y" & Format(EndY, "0.000"))
-                    sr.WriteLine("G00Z" & Format(RapidZ, "0.000"))
-                    sr.WriteLine("G00Y" & Format(StartY, "0.000"))
-                    sr.WriteLine("G00Z" & Format(Zpos + 10, "0.000"))
-                    sr.WriteLine("G01Z" & Format(Zpos, "0.000"))
+                    sw.WriteLine("G00X" & Format(Xpos, "0.000") & "Y" & Format(StartY, "0.000"))
+                    sw.WriteLine("G00Z" & Format(Zpos + 10, "0.000"))
+                    sw.WriteLine("G01Z" & Format(Zpos, "0.000"))
+                    sw.WriteLine("G01Y" & Format(EndY, "0.000"))
+                    sw.WriteLine("G00Z" & Format(RapidZ, "0.000"))
+                    sw.WriteLine("G00Y" & Format(StartY, "0.000"))
+                    sw.WriteLine("G00Z" & Format(Zpos + 10, "0.000"))
+                    sw.WriteLine("G01Z" & Format(Zpos, "0.000"))
                 Else
-                    Lx = sinA * cosG - cosA * sinG
-                    Lz = cosA * cosG + sinA * sinG
+                    Lx = sinA * CosG - cosA * SinG
+                    Lz = cosA * CosG + sinA * SinG
                     Xpos = Xr3 * Lz - UpRad
                     Zpos = Xr3 * Lx - LengZ - DDx - CutR2
                     sinA = Lx
                     cosA = Lz
-                    sr.WriteLine("G01X" & Format(Xpos, "0.000") & "Z" & Format(Zpos, "0.000"))
+                    sw.WriteLine("G01X" & Format(Xpos, "0.000") & "Z" & Format(Zpos, "0.000"))
                 End If
             Next
 
             ' This is an optional stop at the end of the traced profile. The spindle is started
             ' again before the retract.
-            sr.WriteLine("M01")
-            sr.WriteLine("M03")
+            sw.WriteLine("M01")
+            sw.WriteLine("M03")
 
-            sr.WriteLine("G00Z" & Format(RapidZ, "0.000"))
-            sr.WriteLine("G00X0Y0")
-            sr.WriteLine("M05")
-            sr.WriteLine("M02")
-            sr.WriteLine("%")
+            sw.WriteLine("G00Z" & Format(RapidZ, "0.000"))
+            sw.WriteLine("G00X0Y0")
+            sw.WriteLine("M05")
+            sw.WriteLine("M02")
+            sw.WriteLine("%")
 
-            sr.Close()
+            sw.Close()
 
             If English Then
                 MessageBox.Show("finished!", "Confirmation")
@@ -373,13 +373,13 @@ Public Class FormRBallL
         Me.Close()
     End Sub
 
-    Private Sub FormRBall_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub FormRBallL_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
         ' RBallLFlag is True only while this form is open.
         RBallLFlag = False
 
         Try
-            ' The line order here must match the reads in FormRBall_Load: 15 text fields, then G92
+            ' The line order here must match the reads in FormRBallL_Load: 15 text fields, then G92
             ' as 1 or 0, then way as 1 or 2.
             Dim sw As StreamWriter = New StreamWriter(Curdr + "\RMentoriBL.ini")
             sw.WriteLine(txtDia.Text)
@@ -417,7 +417,7 @@ Public Class FormRBallL
         End Try
     End Sub
 
-    Private Sub FormRBall_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormRBallL_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Curdr is set here, and both ini files are looked for in that folder.
         Curdr = Application.StartupPath
@@ -507,7 +507,7 @@ Public Class FormRBallL
     Private Sub BtnDisp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDisp.Click
         'ncplot用
 
-        Dim Flrsim As FormGraphRMentoriL = New FormGraphRMentoriL()
+        Dim formG As FormGraphRMentoriL = New FormGraphRMentoriL()
         ' analysis runs first to rebuild FilePath and the shared values from the current fields.
         If analysis() = False Then Exit Sub
         If ((File.Exists(FilePath) = False)) Then
@@ -527,13 +527,13 @@ Public Class FormRBallL
             End If
             Exit Sub
         End If
-        Call Flrsim.ShowDialog()
+        Call formG.ShowDialog()
     End Sub
 
     Private Sub BtnDispCheck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispCheck.Click
         'ncplot用
 
-        Dim Flrsim As FormGraphRMentoriL = New FormGraphRMentoriL()
+        Dim formG As FormGraphRMentoriL = New FormGraphRMentoriL()
         If analysis() = False Then Exit Sub
         If ((File.Exists(FilePath2) = False)) Then
             If English Then
@@ -551,7 +551,7 @@ Public Class FormRBallL
             End If
             Exit Sub
         End If
-        Call Flrsim.ShowDialog()
+        Call formG.ShowDialog()
     End Sub
 
     '角度からデプスの再計算
@@ -646,10 +646,9 @@ Public Class FormRBallL
             Exit Sub
         End If
         FilePath2 = txtDir.Text + "\" & txtFile2.Text
-        Dim ProcessID As Integer
         ' The path is quoted so that folder and file names with spaces reach the editor as one
         ' argument.
-        ProcessID = Shell(UseEditor + " """ & FilePath2 & """ ", vbNormalFocus)
+        Shell(UseEditor + " """ & FilePath2 & """ ", vbNormalFocus)
 
     End Sub
     'エディタの起動
@@ -663,14 +662,13 @@ Public Class FormRBallL
             Exit Sub
         End If
         FilePath = txtDir.Text + "\" & txtFile.Text
-        Dim ProcessID As Integer
-        ProcessID = Shell(UseEditor + " """ & FilePath & """ ", vbNormalFocus)
+        Shell(UseEditor + " """ & FilePath & """ ", vbNormalFocus)
 
     End Sub
 
     Private Sub BtnTimeA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeA.Click
         'ncplot用
-        Dim Fnctm As FormNcTime = New FormNcTime()
+        Dim formT As FormNcTime = New FormNcTime()
 
         If analysis() = False Then Exit Sub
         If ((File.Exists(FilePath) = False)) Then
@@ -690,8 +688,8 @@ Public Class FormRBallL
             End If
             Exit Sub
         End If
-        Fnctm.LblFile.Text = txtFile.Text
-        Call Fnctm.ShowDialog()
+        formT.LblFile.Text = txtFile.Text
+        Call formT.ShowDialog()
     End Sub
 
     'Mentori.iniファイルからデータ引用
