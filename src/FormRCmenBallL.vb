@@ -127,14 +127,14 @@ Public Class FormRCmenBallL
             Dim Angle As Double         'rad
             Angle = (90.0 - AngD) * Math.PI / 180.0
             TanL = Math.Tan(Angle)
-            SinL = Math.Sin(Angle)
-            CosL = Math.Cos(Angle)
+            sinL = Math.Sin(Angle)
+            cosL = Math.Cos(Angle)
 
             Dim TX1 As Double
             Dim TZ1 As Double
 
-            TX1 = UpRad * SinL
-            TZ1 = UpRad * (1.0 - CosL) / TanL
+            TX1 = UpRad * sinL
+            TZ1 = UpRad * (1.0 - cosL) / TanL
 
             ' This offset is used in every Z below. For radius 5 at 45°: TX1 = 3.536, TZ1 = 1.464, DDx
             ' = 2.071.
@@ -200,10 +200,10 @@ Public Class FormRCmenBallL
             ' ball centre.
             RRR = CutterD / 2.0 + NokosiRyo
             Gamma = UpRad + RRR
-            SinB = SinL
-            CosB = CosL
+            SinB = sinL
+            CosB = cosL
 
-            Dim w As Integer = 1
+            Dim YDir As Integer = 1
 
             fs.WriteLine("%")
             fs.WriteLine("(LOWER " & Format(UpRad, "0.00") & " R CHAMFER BALL)")
@@ -254,14 +254,14 @@ Public Class FormRCmenBallL
                         ' retracting.
                         fs.WriteLine("G01X" & Format(X, "0.000") & "Z" & Format(Z, "0.000"))
                     End If
-                    If w > 0 Then
+                    If YDir > 0 Then
                         fs.WriteLine("G01Y" & Format(EndY, "0.000"))
                     Else
                         fs.WriteLine("G01Y" & Format(StartY, "0.000"))
                     End If
                     ' Reverses the Y direction each pass, so the next cut starts at the end where
                     ' the previous one stopped.
-                    w = w * (-1)
+                    YDir = YDir * (-1)
                 End If
 
                 ' The rotation is carried forward from the last result instead of being recomputed
@@ -302,8 +302,8 @@ Public Class FormRCmenBallL
 
             ' Reset because the main loop left SinB and CosB at 0°, and the check profile must
             ' start again from 45°.
-            SinB = SinL
-            CosB = CosL
+            SinB = sinL
+            CosB = cosL
 
             ' Pass 0 cuts along Y at the full 45° position, then returns to StartY and stays
             ' there. Passes 1 to Nnx feed only in X and Z, tracing the fillet profile once at
@@ -352,8 +352,8 @@ Public Class FormRCmenBallL
                 MessageBox.Show("完了！", "確認")
             End If
 
-        Catch thro As Exception
-            MsgBox(thro.Message)
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -379,12 +379,12 @@ Public Class FormRCmenBallL
     '-----------------------------------------------------------
     '   initialファイル書き込み
     '-----------------------------------------------------------
-    Private Sub FormRCmenBall_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FormRCmenBallL_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         CRBallLFlag = False
         Try
-            ' The line order must match the ReadLine order in FormRCmenBall_Load: 13 text fields,
+            ' The line order must match the ReadLine order in FormRCmenBallL_Load: 13 text fields,
             ' then the G92 flag (1/0), then the way flag (1/2).
-            Dim fs As New System.IO.StreamWriter(CurDr & "\RCMentoriBL.ini")
+            Dim fs As New System.IO.StreamWriter(Curdr & "\RCMentoriBL.ini")
             fs.WriteLine(txtDia.Text)
             fs.WriteLine(txtFeed.Text)
             fs.WriteLine(txtSpeed.Text)
@@ -409,11 +409,11 @@ Public Class FormRCmenBallL
                 fs.WriteLine("2")
             End If
             fs.Close()
-        Catch ee As Exception
+        Catch ex As Exception
             If English Then
-                MsgBox(CurDr & "RCMentoriBL.ini file is can't Write." & vbCrLf & ee.Message, MsgBoxStyle.OkOnly, "Error!")
+                MsgBox(Curdr & "RCMentoriBL.ini file is can't Write." & vbCrLf & ex.Message, MsgBoxStyle.OkOnly, "Error!")
             Else
-                MsgBox(CurDr & "RCMentoriBL.iniファイルが書き込めません。" & vbCrLf & ee.Message, MsgBoxStyle.OkOnly, "エラー！")
+                MsgBox(Curdr & "RCMentoriBL.iniファイルが書き込めません。" & vbCrLf & ex.Message, MsgBoxStyle.OkOnly, "エラー！")
             End If
         End Try
 
@@ -422,14 +422,14 @@ Public Class FormRCmenBallL
     '-----------------------------------------------------------
     '   initializeファイル読み込み
     '-----------------------------------------------------------
-    Private Sub FormRCmenBall_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub FormRCmenBallL_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
-        CurDr = Application.StartupPath
+        Curdr = Application.StartupPath
         CRBallLFlag = True
         Try
-            If System.IO.File.Exists(CurDr & "\RCMentoriBL.ini") Then
+            If System.IO.File.Exists(Curdr & "\RCMentoriBL.ini") Then
 
-                Dim fs As New System.IO.StreamReader(CurDr & "\RCMentoriBL.ini")
+                Dim fs As New System.IO.StreamReader(Curdr & "\RCMentoriBL.ini")
                 txtDia.Text = fs.ReadLine
                 txtFeed.Text = fs.ReadLine
                 txtSpeed.Text = fs.ReadLine
@@ -500,11 +500,11 @@ Public Class FormRCmenBallL
                 btnCancel.Text = "CANCEL"
             End If
 
-        Catch thro As Exception
+        Catch ex As Exception
             If English Then
-                MsgBox(CurDr & "\RCMentoriBL.ini can't read." & vbCrLf & thro.Message)
+                MsgBox(Curdr & "\RCMentoriBL.ini can't read." & vbCrLf & ex.Message)
             Else
-                MsgBox(CurDr & "\RCMentoriBL.iniファイルが読めません。" & vbCrLf & thro.Message)
+                MsgBox(Curdr & "\RCMentoriBL.iniファイルが読めません。" & vbCrLf & ex.Message)
             End If
         End Try
 
@@ -635,9 +635,9 @@ Public Class FormRCmenBallL
     Private Sub btnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRead.Click
         Dim Sdat(20) As String
         Try
-            If System.IO.File.Exists(CurDr & "\CMentori.ini") Then
+            If System.IO.File.Exists(Curdr & "\CMentori.ini") Then
 
-                Dim fs As New System.IO.StreamReader(CurDr & "\CMentori.ini")
+                Dim fs As New System.IO.StreamReader(Curdr & "\CMentori.ini")
                 Dim n As Integer
                 Dim s As String
 
@@ -659,11 +659,11 @@ Public Class FormRCmenBallL
 
             End If
 
-        Catch thro As Exception
+        Catch ex As Exception
             If English Then
-                MsgBox(CurDr & "\CMentori.ini can't read." & vbCrLf & thro.Message)
+                MsgBox(Curdr & "\CMentori.ini can't read." & vbCrLf & ex.Message)
             Else
-                MsgBox(CurDr & "\CMentori.iniファイルが読めません。" & vbCrLf & thro.Message)
+                MsgBox(Curdr & "\CMentori.iniファイルが読めません。" & vbCrLf & ex.Message)
             End If
         End Try
     End Sub
