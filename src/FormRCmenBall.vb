@@ -222,15 +222,15 @@ Public Class FormRCmenBall
                 End If
             End If
 
-            Dim x1, y1, tempX, tempY As Double
+            Dim Xpos, Zpos, tempX, tempY As Double
             Dim dnt As Double
-            Dim sr As IO.StreamWriter = New System.IO.StreamWriter(FilePath)
+            Dim sw As IO.StreamWriter = New System.IO.StreamWriter(FilePath)
 
             Dim R As Double
             Dim CutRN As Double
             Dim i As Integer
             Dim n As Double
-            Dim updown As Integer
+            Dim YDir As Integer
             ' The ball centre stays one cutter radius plus the remainder away from the arc
             ' surface, so R is the radius of the path the centre follows.
             CutRN = CutterD / 2.0 + NokosiRyo
@@ -238,23 +238,23 @@ Public Class FormRCmenBall
             n = 1.0
             dnt = 0.0    '  Ｒ取り開始角度
 
-            updown = 1
+            YDir = 1
 
-            sr.WriteLine("%")
-            sr.WriteLine("(" + Format(UpRad, "0.00") + " R CHAMFER BALL)")
-            sr.WriteLine("(CHAMFER LENGTH " + Format(LengX, "0.000") + "  ANGLE " + Format(AngD, "0.000") + ")")
-            sr.WriteLine("(BALL " + Format(CutterD, "0.00") + " PAI " + Format(NokosiRyo, "0.00") + " REMAINDER)")
-            sr.WriteLine("(SURFACE INTERVAL " + Format(Zkirikomi, "0.00") + ")")
-            sr.WriteLine("(Y START " + Format(StartY, "0.00") + "  Y END " + Format(EndY, "0.00") + ")")
+            sw.WriteLine("%")
+            sw.WriteLine("(" + Format(UpRad, "0.00") + " R CHAMFER BALL)")
+            sw.WriteLine("(CHAMFER LENGTH " + Format(LengX, "0.000") + "  ANGLE " + Format(AngD, "0.000") + ")")
+            sw.WriteLine("(BALL " + Format(CutterD, "0.00") + " PAI " + Format(NokosiRyo, "0.00") + " REMAINDER)")
+            sw.WriteLine("(SURFACE INTERVAL " + Format(Zkirikomi, "0.00") + ")")
+            sw.WriteLine("(Y START " + Format(StartY, "0.00") + "  Y END " + Format(EndY, "0.00") + ")")
             If (G92 = 1) Then
-                sr.WriteLine("G90G92X0Y0Z" + Format(RapidZ, "0.000"))
+                sw.WriteLine("G90G92X0Y0Z" + Format(RapidZ, "0.000"))
             Else
-                sr.WriteLine("G90G00Z" + Format(RapidZ, "0.000"))
-                sr.WriteLine("G00X0Y0")
+                sw.WriteLine("G90G00Z" + Format(RapidZ, "0.000"))
+                sw.WriteLine("G00X0Y0")
             End If
-            sr.WriteLine("S" + Format(Speed, "0"))
-            sr.WriteLine("F" + Format(Feed, "0"))
-            sr.WriteLine("M03")
+            sw.WriteLine("S" + Format(Speed, "0"))
+            sw.WriteLine("F" + Format(Feed, "0"))
+            sw.WriteLine("M03")
 
             ' The pass at angle 0 is not cut; the first pass is already one step around the arc,
             ' and the last lands on 45 degrees.
@@ -268,37 +268,37 @@ Public Class FormRCmenBall
 
                 ' At angle 0 this gives X = -LengX - DDx and Z = NokosiRyo, since R - UpRad -
                 ' CutR2 equals the remainder.
-                x1 = R * tempY - LengX - DDx
-                y1 = R * tempX - UpRad - CutR2
+                Xpos = R * tempY - LengX - DDx
+                Zpos = R * tempX - UpRad - CutR2
 
 
                 If (way = 1) Then
-                    sr.WriteLine("G00X" + Format(x1, "0.000") + "Y" + Format(StartY, "0.000"))
+                    sw.WriteLine("G00X" + Format(Xpos, "0.000") + "Y" + Format(StartY, "0.000"))
                     ' Rapids only to 10 mm above the cutting depth, then feeds the rest of the way
                     ' down.
-                    sr.WriteLine("G00Z" + Format(y1 + 10.0, "0.000"))
-                    sr.WriteLine("G01Z" + Format(y1, "0.000"))
-                    sr.WriteLine("G01Y" + Format(EndY, "0.000"))
-                    sr.WriteLine("G00Z" + Format(RapidZ, "0.000"))
+                    sw.WriteLine("G00Z" + Format(Zpos + 10.0, "0.000"))
+                    sw.WriteLine("G01Z" + Format(Zpos, "0.000"))
+                    sw.WriteLine("G01Y" + Format(EndY, "0.000"))
+                    sw.WriteLine("G00Z" + Format(RapidZ, "0.000"))
                 Else
                     If (i = 1) Then
-                        sr.WriteLine("G00X" + Format(x1, "0.000") + "Y" + Format(StartY, "0.000"))
-                        sr.WriteLine("G00Z" + Format(y1 + 10.0, "0.000"))
-                        sr.WriteLine("G01Z" + Format(y1, "0.000"))
+                        sw.WriteLine("G00X" + Format(Xpos, "0.000") + "Y" + Format(StartY, "0.000"))
+                        sw.WriteLine("G00Z" + Format(Zpos + 10.0, "0.000"))
+                        sw.WriteLine("G01Z" + Format(Zpos, "0.000"))
                     Else
                         ' In two-way mode later passes step X and Z together at feed without
                         ' retracting, then cut Y in the opposite direction to the previous pass.
-                        sr.WriteLine("G01X" + Format(x1, "0.000") + "Z" + Format(y1, "0.000"))
+                        sw.WriteLine("G01X" + Format(Xpos, "0.000") + "Z" + Format(Zpos, "0.000"))
                     End If
 
-                    If (updown > 0.0) Then
-                        sr.WriteLine("G01Y" + Format(EndY, "0.000"))
+                    If (YDir > 0.0) Then
+                        sw.WriteLine("G01Y" + Format(EndY, "0.000"))
                     Else
-                        sr.WriteLine("G01Y" + Format(StartY, "0.000"))
+                        sw.WriteLine("G01Y" + Format(StartY, "0.000"))
                     End If
                     ' Alternates the Y direction: odd passes run toward EndY, even passes return
                     ' to StartY.
-                    updown = updown * -1.0
+                    YDir = YDir * -1.0
 
                 End If
 
@@ -311,37 +311,37 @@ Public Class FormRCmenBall
             ' Two-way cutting retracts only once, at the end; one-way retracts after every pass
             ' inside the loop.
             If (way = 2) Then
-                sr.WriteLine("G00Z" + Format(RapidZ, "0.000"))
+                sw.WriteLine("G00Z" + Format(RapidZ, "0.000"))
             End If
 
-            sr.WriteLine("G00X0Y0")
-            sr.WriteLine("M05")
-            sr.WriteLine("M02")
-            sr.WriteLine("%")
+            sw.WriteLine("G00X0Y0")
+            sw.WriteLine("M05")
+            sw.WriteLine("M02")
+            sw.WriteLine("%")
 
-            sr.Close()
+            sw.Close()
 
 
             ' The check file is written only after the NC file closes without error, so a failure
             ' part way leaves the NC file alone on disk.
-            sr = New System.IO.StreamWriter(FilePath2)
+            sw = New System.IO.StreamWriter(FilePath2)
 
-            sr.WriteLine("%")
-            sr.WriteLine("(CHECK " + Format(UpRad, "0.00") + " R CHAMFER BALL)")
-            sr.WriteLine("(CHAMFER LENGTH " + Format(LengX, "0.000") + "  ANGLE " + Format(AngD, "0.000") + ")")
-            sr.WriteLine("(BALL " + Format(CutterD, "0.00") + " PAI " + Format(NokosiRyo, "0.00") + " REMAINDER)")
-            sr.WriteLine("(SURFACE INTERVAL " + Format(Zkirikomi, "0.00") + ")")
-            sr.WriteLine("(Y START " + Format(StartY, "0.00") + "  Y END " + Format(EndY, "0.00") + ")")
+            sw.WriteLine("%")
+            sw.WriteLine("(CHECK " + Format(UpRad, "0.00") + " R CHAMFER BALL)")
+            sw.WriteLine("(CHAMFER LENGTH " + Format(LengX, "0.000") + "  ANGLE " + Format(AngD, "0.000") + ")")
+            sw.WriteLine("(BALL " + Format(CutterD, "0.00") + " PAI " + Format(NokosiRyo, "0.00") + " REMAINDER)")
+            sw.WriteLine("(SURFACE INTERVAL " + Format(Zkirikomi, "0.00") + ")")
+            sw.WriteLine("(Y START " + Format(StartY, "0.00") + "  Y END " + Format(EndY, "0.00") + ")")
 
             If (G92 = 1) Then
-                sr.WriteLine("G90G92X0Y0Z" + Format(RapidZ, "0.000"))
+                sw.WriteLine("G90G92X0Y0Z" + Format(RapidZ, "0.000"))
             Else
-                sr.WriteLine("G90G00Z" + Format(RapidZ, "0.000"))
-                sr.WriteLine("G00X0Y0")
+                sw.WriteLine("G90G00Z" + Format(RapidZ, "0.000"))
+                sw.WriteLine("G00X0Y0")
             End If
-            sr.WriteLine("S" + Format(Speed, "0"))
-            sr.WriteLine("F" + Format(Feed, "0"))
-            sr.WriteLine("M03")
+            sw.WriteLine("S" + Format(Speed, "0"))
+            sw.WriteLine("F" + Format(Feed, "0"))
+            sw.WriteLine("M03")
 
             n = 1.0
             dnt = 0.0    '  Ｒ取り開始角度
@@ -351,38 +351,38 @@ Public Class FormRCmenBall
             ' profile to check.
             For i = 0 To Nnx
                 If (i = 0) Then
-                    x1 = -LengX
-                    y1 = R - UpRad - CutR2
-                    sr.WriteLine("G00X" + Format(x1, "0.000") + "Y" + Format(StartY, "0.000"))
-                    sr.WriteLine("G00Z" + Format(y1 + 10.0, "0.000"))
-                    sr.WriteLine("G01Z" + Format(y1, "0.000"))
-                    sr.WriteLine("G01Y" + Format(EndY, "0.000"))
-                    sr.WriteLine("G00Z" + Format(RapidZ, "0.000"))
-                    sr.WriteLine("G00Y" + Format(StartY, "0.000"))
-                    sr.WriteLine("G00Z" + Format(y1 + 10.0, "0.000"))
-                    sr.WriteLine("G01Z" + Format(y1, "0.000"))
+                    Xpos = -LengX
+                    Zpos = R - UpRad - CutR2
+                    sw.WriteLine("G00X" + Format(Xpos, "0.000") + "Y" + Format(StartY, "0.000"))
+                    sw.WriteLine("G00Z" + Format(Zpos + 10.0, "0.000"))
+                    sw.WriteLine("G01Z" + Format(Zpos, "0.000"))
+                    sw.WriteLine("G01Y" + Format(EndY, "0.000"))
+                    sw.WriteLine("G00Z" + Format(RapidZ, "0.000"))
+                    sw.WriteLine("G00Y" + Format(StartY, "0.000"))
+                    sw.WriteLine("G00Z" + Format(Zpos + 10.0, "0.000"))
+                    sw.WriteLine("G01Z" + Format(Zpos, "0.000"))
                 Else
                     tempX = (n * CosG - (dnt * SinG))
                     tempY = (dnt * CosG + (n * SinG))
 
-                    x1 = R * tempY - LengX - DDx
-                    y1 = R * tempX - UpRad - CutR2
+                    Xpos = R * tempY - LengX - DDx
+                    Zpos = R * tempX - UpRad - CutR2
                     n = tempX
                     dnt = tempY
-                    sr.WriteLine("G01X" + Format(x1, "0.000") + "Z" + Format(y1, "0.000"))
+                    sw.WriteLine("G01X" + Format(Xpos, "0.000") + "Z" + Format(Zpos, "0.000"))
                 End If
             Next
             ' An optional stop after the profile, with the spindle start given again before the
             ' retract.
-            sr.WriteLine("M01")
-            sr.WriteLine("M03")
-            sr.WriteLine("G00Z" + Format(RapidZ, "0.000"))
-            sr.WriteLine("G00X0Y0")
-            sr.WriteLine("M05")
-            sr.WriteLine("M02")
-            sr.WriteLine("%")
+            sw.WriteLine("M01")
+            sw.WriteLine("M03")
+            sw.WriteLine("G00Z" + Format(RapidZ, "0.000"))
+            sw.WriteLine("G00X0Y0")
+            sw.WriteLine("M05")
+            sw.WriteLine("M02")
+            sw.WriteLine("%")
 
-            sr.Close()
+            sw.Close()
 
             If English Then
                 MessageBox.Show( _
@@ -703,7 +703,7 @@ Public Class FormRCmenBall
 
     Private Sub btnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRead.Click
         Dim fp As IO.StreamReader
-        Dim flag As Integer
+        Dim count As Integer
         Dim buffer As String
         ' Indexes 1 to 20 are used. A file longer than 20 lines throws, and the Catch reports it
         ' as unreadable.
@@ -714,21 +714,21 @@ Public Class FormRCmenBall
 
                 '   データ読み込み
                 '  すべてのデータを読む
-                flag = 0
+                count = 0
                 Do
                     buffer = fp.ReadLine()
                     If buffer Is Nothing Then
                         Exit Do
                     End If
-                    flag = flag + 1
-                    data(flag) = buffer
+                    count = count + 1
+                    data(count) = buffer
                 Loop While buffer IsNot Nothing
 
                 fp.Close()
 
                 ' A count other than 18 only warns; the four fields are still loaded, and any of
                 ' them may be empty if the file is short.
-                If flag <> 18 Then
+                If count <> 18 Then
                     MsgBox("データの数が違うので、確認が必要です。")
                 End If
                 Me.txtZrapid.Text = data(10)
