@@ -253,8 +253,8 @@ Public Class FormRadius
             Dim Xk As Integer
             Dim Tk As Double
             Dim Kd As Double
-            Dim Ze As Integer
-            Dim jack As Integer
+            Dim YDir As Integer
+            Dim LastLevel As Integer
             Dim Cnt As Integer
 
 
@@ -290,9 +290,9 @@ Public Class FormRadius
             Kc = Kc + Yn * Zkirikomi
 
             KL = Xbase - Kc
-            ' jack stays -1 until the final level has been forced to Xr. The next step then drops
-            ' Zn below Xr and ends the loop.
-            jack = -1 'ナナメＺ切り込み量出しのため
+            ' LastLevel stays -1 until the final level has been forced to Xr. The next step then
+            ' drops Zn below Xr and ends the loop.
+            LastLevel = -1 'ナナメＺ切り込み量出しのため
             sw1.WriteLine("%")
             sw1.WriteLine("(ANY ANGLE CHAMFER RADIUS)")
 
@@ -345,8 +345,8 @@ Public Class FormRadius
 
                 End If
 
-                ' Ze is used only for round trips: +1 cuts toward EndY, -1 back toward StartY.
-                Ze = 1                    'Y方向+=1， −=-1
+                ' YDir is used only for round trips: +1 cuts toward EndY, -1 back toward StartY.
+                YDir = 1                    'Y方向+=1， −=-1
                 Xpos = Xbase - Tk       'Tk切り込み
                 Cnt = 1
                 ' The tolerance lets the last pass land on Kc despite rounding. Example: Tk 1.0343
@@ -367,12 +367,12 @@ Public Class FormRadius
                         sw1.WriteLine("G00Z" & Format(RapidZ, "0.000"))
                     Else
                         sw1.WriteLine("G01X" & Format(Xpos, "0.000"))      'X方向
-                        If Ze > 0.0 Then              'Y方向
+                        If YDir > 0.0 Then              'Y方向
                             sw1.WriteLine("Y" & Format(EndY, "0.000"))
                         Else
                             sw1.WriteLine("Y" & Format(StartY, "0.000"))
                         End If
-                        Ze = -Ze
+                        YDir = -YDir
                     End If
                     Cnt = Cnt + 1
                     Xpos = Xpos - Tk
@@ -386,13 +386,13 @@ Public Class FormRadius
 
                 ' A full step is taken while more than one step remains above Xr. Otherwise the
                 ' last level is set exactly to Xr with limit XL.
-                If jack > 0 Or (Zn - Xr) > Zkirikomi Then
+                If LastLevel > 0 Or (Zn - Xr) > Zkirikomi Then
                     Zn = Zn - Zkirikomi
                     Kc = Kc + Yn * Zkirikomi
                 Else
                     Zn = Xr
                     Kc = XL
-                    jack = 1
+                    LastLevel = 1
                 End If
                 KL = Xbase - Kc
 
@@ -405,7 +405,7 @@ Public Class FormRadius
 
 
             ' The check program reuses Xbase, ZL, Xr, XL and the other values computed above. Kc,
-            ' Zn, KL and jack are reset here because the roughing loop changed them.
+            ' Zn, KL and LastLevel are reset here because the roughing loop changed them.
             sw1 = New StreamWriter(FilePath2)
 
             ' Unlike the roughing program, this level is cut at Zn = 0 with the top-level limit,
@@ -413,7 +413,7 @@ Public Class FormRadius
             Kc = -(LengX - Xmen + CCn)
             Zn = 0.0
             KL = Xbase - Kc
-            jack = -1 'ナナメＺ切り込み量出しのため
+            LastLevel = -1 'ナナメＺ切り込み量出しのため
             sw1.WriteLine("%")
             sw1.WriteLine("(CHECK ANY ANGLE CHAMFER RADIUS)")
             sw1.WriteLine("(CHAMFER LENGTH " & Format(LengX, "0.000") & "  ANGLE " _
@@ -457,7 +457,7 @@ Public Class FormRadius
                 Tk = KL / Xk
             End If
 
-            Ze = 1                    'Y方向+=1， −=-1
+            YDir = 1                    'Y方向+=1， −=-1
             Xpos = Xbase - Tk       'Tk切り込み
             Cnt = 1
             While Xpos + 0.01 >= Kc
@@ -474,12 +474,12 @@ Public Class FormRadius
                     sw1.WriteLine("G00Z" & Format(RapidZ, "0.000"))
                 Else
                     sw1.WriteLine("G01X" & Format(Xpos, "0.000"))      'X方向
-                    If Ze > 0.0 Then              'Y方向
+                    If YDir > 0.0 Then              'Y方向
                         sw1.WriteLine("Y" & Format(EndY, "0.000"))
                     Else
                         sw1.WriteLine("Y" & Format(StartY, "0.000"))
                     End If
-                    Ze = -Ze
+                    YDir = -YDir
                 End If
                 Cnt = Cnt + 1
                 Xpos = Xpos - Tk
@@ -496,7 +496,7 @@ Public Class FormRadius
             sw1.WriteLine("G00Z" & Format(Zz + 10.0, "0.000"))
             sw1.WriteLine("G01Z" & Format(Zz, "0.000"))
 
-            jack = -1
+            LastLevel = -1
 
             ' This walks the same Z levels as the roughing loop. Each level emits one diagonal G01
             ' in X and Z, which traces the chamfer line instead of cutting passes.
@@ -507,13 +507,13 @@ Public Class FormRadius
 
                 Zz = Zn + NokosiRyo
                 sw1.WriteLine("G01X" & Format(Kc, "0.000") & "Z" & Format(Zz, "0.000"))
-                If jack > 0 Or (Zn - Xr) > Zkirikomi Then
+                If LastLevel > 0 Or (Zn - Xr) > Zkirikomi Then
                     Zn = Zn - Zkirikomi
                     Kc = Kc + Yn * Zkirikomi
                 Else
                     Zn = Xr
                     Kc = XL
-                    jack = 1
+                    LastLevel = 1
                 End If
             End While
 
@@ -853,7 +853,7 @@ Public Class FormRadius
         Shell(UseEditor & " """ & FilePath & """ ", AppWinStyle.NormalFocus)
     End Sub
     Private Sub BtnTimeA_Click(sender As Object, e As EventArgs) Handles BtnTimeA.Click
-        Dim FormNcPlot As New FormNcTime
+        Dim formT As New FormNcTime
         If analysis() = False Then Exit Sub
 
         If File.Exists(FilePath) = False Then
@@ -873,8 +873,8 @@ Public Class FormRadius
             End If
             Exit Sub
         End If
-        FormNcPlot.LblFile.Text = txtFile.Text
-        FormNcPlot.ShowDialog()
+        formT.LblFile.Text = txtFile.Text
+        formT.ShowDialog()
     End Sub
 
     Private Sub Label16_Click(sender As Object, e As EventArgs) Handles Label16.Click
