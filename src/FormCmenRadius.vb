@@ -186,8 +186,8 @@ Public Class FormCmenRadius
             Dim locX As Double
             Dim locZ As Double
             Dim kaisu As Integer
-            Dim toggle As Integer
-            Dim uroku As Integer
+            Dim LastLevel As Integer
+            Dim YDir As Integer
             ' X of the tool centre at the wall: half the cutter plus the remainder.
             dkoX = CutterD / 2 + NokosiRyo
 
@@ -219,7 +219,7 @@ Public Class FormCmenRadius
             EndZ1 += n * Zkirikomi
             DistZk = CutWidX - EndZ1
             ' Set to 1 once the last level has been snapped to EndZ2.
-            toggle = -1
+            LastLevel = -1
 
             sw.WriteLine("%")
 
@@ -261,7 +261,7 @@ Public Class FormCmenRadius
                     kaisu += 1
                     DistX = DistZk / kaisu
                 End If
-                uroku = 1
+                YDir = 1
                 ' Passes step from dkoX toward EndZ1. The last one lands on EndZ1, giving exactly
                 ' kaisu passes.
                 EndX = dkoX - DistX
@@ -282,10 +282,10 @@ Public Class FormCmenRadius
                         sw.WriteLine("G00Z" & Format(RapidZ, "0.000"))
                     Else
                         sw.WriteLine("G01X" & Format(EndX, "0.000"))
-                        ' The Y move has no G code and relies on G01 still being modal. uroku
+                        ' The Y move has no G code and relies on G01 still being modal. YDir
                         ' alternates the end Y.
-                        If uroku > 0 Then sw.WriteLine("Y" & Format(EndY, "0.000")) Else sw.WriteLine("Y" & Format(StartY, "0.000"))
-                        uroku = uroku * (-1)
+                        If YDir > 0 Then sw.WriteLine("Y" & Format(EndY, "0.000")) Else sw.WriteLine("Y" & Format(StartY, "0.000"))
+                        YDir = YDir * (-1)
                     End If
                     i += 1
                     EndX -= DistX
@@ -295,15 +295,15 @@ Public Class FormCmenRadius
                 If way = 2 Then sw.WriteLine("G00Z" & Format(RapidZ, "0.000"))
 
                 ' A normal step is taken while more than one step remains. Otherwise the level
-                ' snaps to EndZ2 with limit EndZ. After that level, toggle forces a step below
+                ' snaps to EndZ2 with limit EndZ. After that level, LastLevel forces a step below
                 ' EndZ2 and the loop ends.
-                If toggle > 0 Or locZ - EndZ2 > Zkirikomi Then
+                If LastLevel > 0 Or locZ - EndZ2 > Zkirikomi Then
                     locZ -= Zkirikomi
                     EndZ1 += n * Zkirikomi
                 Else
                     locZ = EndZ2
                     EndZ1 = EndZ
-                    toggle = 1
+                    LastLevel = 1
                 End If
                 DistZk = CutWidX - EndZ1
             End While
@@ -321,7 +321,7 @@ Public Class FormCmenRadius
             EndZ1 = -(LengX - dkoX + dx)
             locZ = 0
             DistZk = CutWidX - EndZ1
-            toggle = -1
+            LastLevel = -1
 
             sw.WriteLine("%")
 
@@ -362,7 +362,7 @@ Public Class FormCmenRadius
                 kaisu += 1
                 DistX = DistZk / kaisu
             End If
-            uroku = 1
+            YDir = 1
             EndX = dkoX - DistX
             i = 1
             While EndX + 0.01 >= EndZ1
@@ -379,8 +379,8 @@ Public Class FormCmenRadius
                     sw.WriteLine("G00Z" & Format(RapidZ, "0.000"))
                 Else
                     sw.WriteLine("G01X" & Format(EndX, "0.000"))
-                    If uroku > 0 Then sw.WriteLine("Y" & Format(EndY, "0.000")) Else sw.WriteLine("Y" & Format(StartY, "0.000"))
-                    uroku = uroku * (-1)
+                    If YDir > 0 Then sw.WriteLine("Y" & Format(EndY, "0.000")) Else sw.WriteLine("Y" & Format(StartY, "0.000"))
+                    YDir = YDir * (-1)
                 End If
                 i += 1
                 EndX -= DistX
@@ -392,7 +392,7 @@ Public Class FormCmenRadius
             sw.WriteLine("G00X" & Format(EndZ1, "0.000") & "Y" & Format(StartY, "0.000"))
             sw.WriteLine("G00Z" & Format(dz + 10, "0.000"))
             sw.WriteLine("G01Z" & Format(dz, "0.000"))
-            toggle = -1
+            LastLevel = -1
 
             locZ -= Zkirikomi
             EndZ1 += n * Zkirikomi
@@ -404,13 +404,13 @@ Public Class FormCmenRadius
                 ' remainder) with the same snapping as the cutting loop.
                 sw.WriteLine("G01X" & Format(EndZ1, "0.000") & "Z" & Format(dz, "0.000"))
 
-                If toggle > 0 Or locZ - EndZ2 > Zkirikomi Then
+                If LastLevel > 0 Or locZ - EndZ2 > Zkirikomi Then
                     locZ -= Zkirikomi
                     EndZ1 += n * Zkirikomi
                 Else
                     locZ = EndZ2
                     EndZ1 = EndZ
-                    toggle = 1
+                    LastLevel = 1
                 End If
             End While
             sw.WriteLine("M01")
