@@ -34,8 +34,8 @@ Public Class FormCmenBall
             Dim Ikosa, Zthick As Double
 
             Dim iX, zZ, zZk As Double
-            Dim i, j As Integer
-            Dim l As Integer
+            Dim i, LastLevel As Integer
+            Dim YDir As Integer
             ' The ball centre offset includes the remainder, so every X below shifts by it. Z gets
             ' the remainder added only when it is written out.
             ro = CutterD / 2 + NokosiRyo
@@ -60,9 +60,9 @@ Public Class FormCmenBall
             ' equals 0.071 + 2 + 1.464. The snapped last pass therefore stays on the same 45°
             ' line.
             zN = iX + LengX + zC2
-            l = 1
+            YDir = 1
             i = 1
-            j = -1
+            LastLevel = -1
             ' The first cut is already one Z step down, so the cutting program never runs a pass
             ' at Z0. The check program does.
             zZ = zZ - Zkirikomi
@@ -122,25 +122,25 @@ Public Class FormCmenBall
                         ' stroke, without retracting.
                         writer.WriteLine("G01X" & Format(iX, "0.000") & "Z" & Format(zZ + NokosiRyo, "0.000"))
                     End If
-                    If l > 0 Then
+                    If YDir > 0 Then
                         writer.WriteLine("G01Y" & Format(EndY, "0.000"))
                     Else
                         writer.WriteLine("G01Y" & Format(StartY, "0.000"))
                     End If
-                    ' l alternates the stroke direction. The first stroke always goes to EndY.
-                    l = l * -1
+                    ' YDir alternates the stroke direction. The first stroke always goes to EndY.
+                    YDir = YDir * -1
                 End If
                 i = i + 1
                 ' When no more than one full step is left, the last pass is snapped to zNend and
-                ' zN instead of stepping past them. j then marks that pass as done, so the next
-                ' step drops below zNend and ends the loop.
-                If j > 0 Or zZ - zNend > Zkirikomi Then
+                ' zN instead of stepping past them. LastLevel then marks that pass as done, so the
+                ' next step drops below zNend and ends the loop.
+                If LastLevel > 0 Or zZ - zNend > Zkirikomi Then
                     zZ = zZ - Zkirikomi
                     iX = iX + (Ikosa * Zkirikomi)
                 Else
                     zZ = zNend
                     iX = zN
-                    j = 1
+                    LastLevel = 1
                 End If
             End While
             ' Only two-way needs this retract, because one-way already lifted to RapidZ after its
@@ -156,11 +156,11 @@ Public Class FormCmenBall
 
             '人口球のNCファイルを書き込む。
             writer = New StreamWriter(FilePath2)
-            ' The check program restarts at Z0 with the starting X and j reset. zNend, zN and
-            ' Ikosa carry over from the cutting program.
+            ' The check program restarts at Z0 with the starting X and LastLevel reset. zNend, zN
+            ' and Ikosa carry over from the cutting program.
             iX = -(LengX - ro + Zthick)
             zZ = 0
-            j = -1
+            LastLevel = -1
             writer.WriteLine("%")
             writer.WriteLine("(CHECK CHAMFER BALL)")
             writer.WriteLine("(CHAMFER LENGTH " & Format(LengX, "0.00") & ")")
@@ -192,13 +192,13 @@ Public Class FormCmenBall
             ' stepping and final snap as the cutting loop.
             While zZ + 0.01 >= zNend
                 writer.WriteLine("G01X" & Format(iX, "0.000") & "Z" & Format(zZ + NokosiRyo, "0.000"))
-                If j > 0 Or zZ - zNend > Zkirikomi Then
+                If LastLevel > 0 Or zZ - zNend > Zkirikomi Then
                     zZ = zZ - Zkirikomi
                     iX = iX + (Ikosa * Zkirikomi)
                 Else
                     zZ = zNend
                     iX = zN
-                    j = 1
+                    LastLevel = 1
                 End If
             End While
             ' M01 is an optional stop at the bottom of the profile, before the retract.
