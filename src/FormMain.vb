@@ -111,7 +111,7 @@ Public Class FormMain
         ' This rewrites all six lines of Parameter.ini. The order must match the reads in
         ' FormMain_Load, because the file has no keys and each value is read back by its position.
         ' A copy refused at start has read no settings, so it writes none.
-        If bln Then
+        If ownsMutex Then
             objStream = New StreamWriter(Curdr + "\Parameter.ini")
             objStream.WriteLine(UseEditor)
 
@@ -130,15 +130,15 @@ Public Class FormMain
 
     End Sub
     Private objMutex As Mutex
-    Private bln As Boolean
+    Private ownsMutex As Boolean
 
     '*********************************** ロード **********************************************
     Private Sub FormMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' A named mutex keeps to one running copy; WaitOne(0) does not wait and returns False when
         ' another process already owns the name.
         objMutex = New Mutex(False, "Mentori")
-        bln = objMutex.WaitOne(0, False)
-        If bln = False Then
+        ownsMutex = objMutex.WaitOne(0, False)
+        If ownsMutex = False Then
             If English = True Then
                 MessageBox.Show("Already Program has started!")
             Else
