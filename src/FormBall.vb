@@ -167,7 +167,7 @@ Public Class FormBall
                 End If
             End If
 
-            Dim SaC, CzX, CxZ, SaMk, CzR, Cx, Cz, Yo, Yend, Z As Double
+            Dim SaC, CzX, CxZ, SaMk, CzR, Cx, Cz, Xo, Xend, Z As Double
             Dim HyoN, UpN, RdX As Integer
             Dim StackK As Double
             Dim sw As New System.IO.StreamWriter(FilePath) 'ファイルのオープン
@@ -183,14 +183,14 @@ Public Class FormBall
             '一回切り込み量計算
             CzX = 1.0 / TanG
             ' Worked numbers: ball 10, remainder 0, length 5, 45 degrees gives Cx 5, SaC, CzR and
-            ' CxZ each 1.464, and SaMk 2.929. So Yo is -2.929, Cz is -6.464 and Yend is 3.536.
+            ' CxZ each 1.464, and SaMk 2.929. So Xo is -2.929, Cz is -6.464 and Xend is 3.536.
             ' With CzX = 1, a Z down of 1 moves the first pass to Z -1 and X -1.929.
-            Yo = -(LengX - Cx + SaMk)
+            Xo = -(LengX - Cx + SaMk)
             Z = 0
             '円の中心は面の最後からの円中心複点
             Cz = -(TanG * LengX + CxZ)
             '終点
-            Yend = Yo + LengX + CzR
+            Xend = Xo + LengX + CzR
             HyoN = 1    '往復する時の表裏の区別
             RdX = 1
             UpN = -1    '上か下か
@@ -198,7 +198,7 @@ Public Class FormBall
             Z = Z - Zkirikomi
             ' The first pass is already one Z down deep, and X moves by CzX per unit of depth
             ' along the chamfer slope.
-            Yo = Yo + CzX * Zkirikomi
+            Xo = Xo + CzX * Zkirikomi
             '================
             '= ヘッダー部分 =
             '================
@@ -217,7 +217,7 @@ Public Class FormBall
             sw.WriteLine("S" & Format(Speed, "0"))
             sw.WriteLine("F" & Format(Feed, "0"))
             sw.WriteLine("M03")
-            sw.WriteLine("G00X" & Format(Yo, "0.000") & "Y" & Format(StartY, "0.000"))
+            sw.WriteLine("G00X" & Format(Xo, "0.000") & "Y" & Format(StartY, "0.000"))
             ' The tool rapids to 10 above the cut depth and then feeds the rest, so the last 10 is
             ' always a feed move. Z carries the remainder, so the remainder also lifts each
             ' printed Z.
@@ -236,7 +236,7 @@ Public Class FormBall
                         sw.WriteLine("G00Y" & Format(StartY, "0.000"))
                         sw.WriteLine("G00Z" & Format(StackK + NokosiRyo + 10.0, "0.000"))
                         sw.WriteLine("G01Z" & Format(StackK + NokosiRyo, "0.000"))  '一点端末の切り込み
-                        sw.WriteLine("G01X" & Format(Yo, "0.000") & "Z" & Format(Z + NokosiRyo, "0.000"))
+                        sw.WriteLine("G01X" & Format(Xo, "0.000") & "Z" & Format(Z + NokosiRyo, "0.000"))
                     End If
                     sw.WriteLine("G01Y" & Format(EndY, "0.000"))   '切削 y
                     sw.WriteLine("G00Z" & Format(RapidZ, "0.000"))
@@ -245,7 +245,7 @@ Public Class FormBall
                     StackK = Z
                 Else '往復加工
                     If RdX > 1 Then
-                        sw.WriteLine("G01X" & Format(Yo, "0.000") & "Z" & Format(Z + NokosiRyo, "0.000"))
+                        sw.WriteLine("G01X" & Format(Xo, "0.000") & "Z" & Format(Z + NokosiRyo, "0.000"))
                     End If
                     ' HyoN flips sign every pass, so two-way cutting alternates between EndY and
                     ' StartY, starting toward EndY.
@@ -260,15 +260,15 @@ Public Class FormBall
                 '= 一深さの計算    =
                 '====================
                 RdX = RdX + 1     '切り込みの回数を計算
-                ' After the last full step, Z snaps to the final depth Cz and X to Yend, so one
+                ' After the last full step, Z snaps to the final depth Cz and X to Xend, so one
                 ' pass runs exactly on the chamfer end. UpN = 1 then forces a full step below Cz,
                 ' which ends the loop.
                 If (UpN > 0) Or (Z - Cz > Zkirikomi) Then
                     Z = Z - Zkirikomi   '一切り込み
-                    Yo = Yo + CzX * Zkirikomi   '一切り込み
+                    Xo = Xo + CzX * Zkirikomi   '一切り込み
                 Else
                     Z = Cz
-                    Yo = Yend
+                    Xo = Xend
                     UpN = 1
                 End If
             End While
@@ -288,7 +288,7 @@ Public Class FormBall
             sw = New System.IO.StreamWriter(FilePath2)
 
             '### 補助変数がリセットされないので以下を追記し調整 (20110612)
-            Yo = -(LengX - Cx + SaMk)
+            Xo = -(LengX - Cx + SaMk)
             Z = 0
             UpN = -1    '上か下か
             '
@@ -307,7 +307,7 @@ Public Class FormBall
             sw.WriteLine("S" & Format(Speed, "0"))
             sw.WriteLine("F" & Format(Feed, "0"))
             sw.WriteLine("M03")
-            sw.WriteLine("G00X" & Format(Yo, "0.000") & "Y" & Format(StartY, "0.000"))
+            sw.WriteLine("G00X" & Format(Xo, "0.000") & "Y" & Format(StartY, "0.000"))
             sw.WriteLine("G00Z" & Format(Z + NokosiRyo + 10.0, "0.000"))
             sw.WriteLine("G01Z" & Format(Z + NokosiRyo, "0.000"))  '一点端末の切り込み
             ' The line has no motion code, so it carries the modal G01 from the line before.
@@ -318,16 +318,16 @@ Public Class FormBall
             ' The check path starts at Z 0, not one Z down below it, and only moves in X and Z at
             ' StartY. It traces the chamfer profile once instead of cutting along Y.
             While (Z + 0.01 >= Cz)
-                sw.WriteLine("G01X" & Format(Yo, "0.000") & "Z" & Format(Z + NokosiRyo, "0.000"))
+                sw.WriteLine("G01X" & Format(Xo, "0.000") & "Z" & Format(Z + NokosiRyo, "0.000"))
                 '====================
                 '= 一深さの計算    =
                 '====================
                 If (UpN > 0) Or (Z - Cz > Zkirikomi) Then
                     Z = Z - Zkirikomi   '一切り込み
-                    Yo = Yo + CzX * Zkirikomi   '一切り込み
+                    Xo = Xo + CzX * Zkirikomi   '一切り込み
                 Else
                     Z = Cz
-                    Yo = Yend
+                    Xo = Xend
                     UpN = 1
                 End If
             End While
