@@ -30,7 +30,7 @@ Public Class FormCmenBall
             'NCファイルを書き込む。
             Dim writer As New StreamWriter(FilePath)
             Dim ro As Double
-            Dim zC, zC2, zN, zN2, zNend As Double
+            Dim zC, zC2, iXend, zN2, zNend As Double
             Dim Ikosa, Zthick As Double
 
             Dim iX, zZ, zZk As Double
@@ -55,11 +55,11 @@ Public Class FormCmenBall
             ' -3.464 in the example.
             zNend = -(TanG * LengX + zN2)
 
-            ' zN is the X that the stepped line reaches at zNend. For cutter 10, remainder 0 and
+            ' iXend is the X that the stepped line reaches at zNend. For cutter 10, remainder 0 and
             ' length 2, start X is 0.071 and zNend is -3.464, so 0.071 + 3.464 = 3.536, which
             ' equals 0.071 + 2 + 1.464. The snapped last pass therefore stays on the same 45°
             ' line.
-            zN = iX + LengX + zC2
+            iXend = iX + LengX + zC2
             YDir = 1
             i = 1
             LastLevel = -1
@@ -132,14 +132,14 @@ Public Class FormCmenBall
                 End If
                 i = i + 1
                 ' When no more than one full step is left, the last pass is snapped to zNend and
-                ' zN instead of stepping past them. LastLevel then marks that pass as done, so the
-                ' next step drops below zNend and ends the loop.
+                ' iXend instead of stepping past them. LastLevel then marks that pass as done, so
+                ' the next step drops below zNend and ends the loop.
                 If LastLevel > 0 Or zZ - zNend > Zkirikomi Then
                     zZ = zZ - Zkirikomi
                     iX = iX + (Ikosa * Zkirikomi)
                 Else
                     zZ = zNend
-                    iX = zN
+                    iX = iXend
                     LastLevel = 1
                 End If
             End While
@@ -156,7 +156,7 @@ Public Class FormCmenBall
 
             '人口球のNCファイルを書き込む。
             writer = New StreamWriter(FilePath2)
-            ' The check program restarts at Z0 with the starting X and LastLevel reset. zNend, zN
+            ' The check program restarts at Z0 with the starting X and LastLevel reset. zNend, iXend
             ' and Ikosa carry over from the cutting program.
             iX = -(LengX - ro + Zthick)
             zZ = 0
@@ -197,7 +197,7 @@ Public Class FormCmenBall
                     iX = iX + (Ikosa * Zkirikomi)
                 Else
                     zZ = zNend
-                    iX = zN
+                    iX = iXend
                     LastLevel = 1
                 End If
             End While
