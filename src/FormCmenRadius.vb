@@ -179,8 +179,8 @@ Public Class FormCmenRadius
             Dim CutWidX As Double
             Dim DistX As Double
             Dim DistZk As Double
-            Dim EndZ As Double
-            Dim EndZ1 As Double
+            Dim XLimitEnd As Double
+            Dim XLimit As Double
             Dim EndZ2 As Double
             Dim EndX As Double
             Dim locX As Double
@@ -200,14 +200,14 @@ Public Class FormCmenRadius
             dx = k + l
             n = 1 / TanG
             ' X limit at the top of the chamfer. With cutter 10, length 3 and the numbers above:
-            ' EndZ1 = -(3 - 5 + 2.929) ≈ -0.929.
-            EndZ1 = -(LengX - dkoX + dx)
+            ' XLimit = -(3 - 5 + 2.929) ≈ -0.929.
+            XLimit = -(LengX - dkoX + dx)
             locZ = 0
             ' Deepest Z level. With the same numbers: -(3 + 1.464) ≈ -4.464.
             EndZ2 = -(TanG * LengX + m)
             ' X limit at the deepest level, ≈ 3.536 in the example. It must be taken from the
-            ' unshifted EndZ1, so it has to stay before the first Z step shifts EndZ1.
-            EndZ = EndZ1 + LengX + l
+            ' unshifted XLimit, so it has to stay before the first Z step shifts XLimit.
+            XLimitEnd = XLimit + LengX + l
             CutWidX = dkoX
             ' Start X lies outside the wall by the X clearance.
             locX = dkoX + RapidXplus
@@ -216,8 +216,8 @@ Public Class FormCmenRadius
             ' Zカット
             locZ -= Zkirikomi
             ' On a 45 degree face, each Z step moves the X limit by n times the step.
-            EndZ1 += n * Zkirikomi
-            DistZk = CutWidX - EndZ1
+            XLimit += n * Zkirikomi
+            DistZk = CutWidX - XLimit
             ' Set to 1 once the last level has been snapped to EndZ2.
             LastLevel = -1
 
@@ -262,11 +262,11 @@ Public Class FormCmenRadius
                     DistX = DistZk / kaisu
                 End If
                 YDir = 1
-                ' Passes step from dkoX toward EndZ1. The last one lands on EndZ1, giving exactly
+                ' Passes step from dkoX toward XLimit. The last one lands on XLimit, giving exactly
                 ' kaisu passes.
                 EndX = dkoX - DistX
                 i = 1
-                While EndX + 0.01 >= EndZ1
+                While EndX + 0.01 >= XLimit
                     ' One way: every pass cuts from StartY to EndY. Passes after the first rapid
                     ' back to StartY and re-enter from 10 above.
                     If way = 1 Then
@@ -294,18 +294,18 @@ Public Class FormCmenRadius
                 ' rapid runs at the rapid height.
                 If way = 2 Then sw.WriteLine("G00Z" & Format(RapidZ, "0.000"))
 
-                ' A normal step is taken while more than one step remains. Otherwise the level
-                ' snaps to EndZ2 with limit EndZ. After that level, LastLevel forces a step below
+                ' A normal step is taken while more than one step remains. Otherwise the level snaps
+                ' to EndZ2 with limit XLimitEnd. After that level, LastLevel forces a step below
                 ' EndZ2 and the loop ends.
                 If LastLevel > 0 Or locZ - EndZ2 > Zkirikomi Then
                     locZ -= Zkirikomi
-                    EndZ1 += n * Zkirikomi
+                    XLimit += n * Zkirikomi
                 Else
                     locZ = EndZ2
-                    EndZ1 = EndZ
+                    XLimit = XLimitEnd
                     LastLevel = 1
                 End If
-                DistZk = CutWidX - EndZ1
+                DistZk = CutWidX - XLimit
             End While
 
             sw.WriteLine("G00X0Y0")
@@ -314,13 +314,14 @@ Public Class FormCmenRadius
             sw.WriteLine("%")
             sw.Close()
 
-            ' The check program reuses dkoX, dx, locX and EndZ computed for the cutting program.
+            ' The check program reuses dkoX, dx, locX and XLimitEnd computed for the cutting
+            ' program.
             sw = New IO.StreamWriter(FilePath2)
             ' Zカット
 
-            EndZ1 = -(LengX - dkoX + dx)
+            XLimit = -(LengX - dkoX + dx)
             locZ = 0
-            DistZk = CutWidX - EndZ1
+            DistZk = CutWidX - XLimit
             LastLevel = -1
 
             sw.WriteLine("%")
@@ -365,7 +366,7 @@ Public Class FormCmenRadius
             YDir = 1
             EndX = dkoX - DistX
             i = 1
-            While EndX + 0.01 >= EndZ1
+            While EndX + 0.01 >= XLimit
                 If way = 1 Then
                     If i = 1 Then
                         sw.WriteLine("G01X" & Format(EndX, "0.000"))
@@ -389,27 +390,27 @@ Public Class FormCmenRadius
             If way = 2 Then sw.WriteLine("G00Z" & Format(RapidZ, "0.000"))
 
             ' Moves to the top X limit to trace the 45 degree edge.
-            sw.WriteLine("G00X" & Format(EndZ1, "0.000") & "Y" & Format(StartY, "0.000"))
+            sw.WriteLine("G00X" & Format(XLimit, "0.000") & "Y" & Format(StartY, "0.000"))
             sw.WriteLine("G00Z" & Format(dz + 10, "0.000"))
             sw.WriteLine("G01Z" & Format(dz, "0.000"))
             LastLevel = -1
 
             locZ -= Zkirikomi
-            EndZ1 += n * Zkirikomi
+            XLimit += n * Zkirikomi
             While locZ + 0.01 >= EndZ2
 
                 dz = locZ + NokosiRyo
 
-                ' Each point is one Z step down and n steps in X, ending at (EndZ, EndZ2 +
+                ' Each point is one Z step down and n steps in X, ending at (XLimitEnd, EndZ2 +
                 ' remainder) with the same snapping as the cutting loop.
-                sw.WriteLine("G01X" & Format(EndZ1, "0.000") & "Z" & Format(dz, "0.000"))
+                sw.WriteLine("G01X" & Format(XLimit, "0.000") & "Z" & Format(dz, "0.000"))
 
                 If LastLevel > 0 Or locZ - EndZ2 > Zkirikomi Then
                     locZ -= Zkirikomi
-                    EndZ1 += n * Zkirikomi
+                    XLimit += n * Zkirikomi
                 Else
                     locZ = EndZ2
-                    EndZ1 = EndZ
+                    XLimit = XLimitEnd
                     LastLevel = 1
                 End If
             End While
