@@ -33,8 +33,8 @@ Public Class FormRadius
             ' The body runs once: each branch leaves through Exit Function or Exit Do.
             Do
                 AngD = CDbl(txtAngle.Text)
-                ' The angle must lie strictly between 0 and 90 so that TanG is positive and finite. Yn
-                ' and Kb later divide by TanG.
+                ' The angle must lie strictly between 0 and 90 so that TanG is positive and finite.
+                ' XPerZ and Kb later divide by TanG.
                 If (AngD <= 0.0 Or AngD >= 90.0) Then
                     If English Then
                         MsgBox("Input Angle while 0 < Angle < 90 degrees.", MsgBoxStyle.OkOnly, "Error!")
@@ -240,13 +240,13 @@ Public Class FormRadius
             Dim Xmen As Double
             Dim Ka As Double
             Dim CCn As Double
-            Dim Yn As Double
+            Dim XPerZ As Double
             Dim Kc As Double
             Dim Zn As Double
-            Dim Xr As Double
+            Dim ZEnd As Double
             Dim XL As Double
             Dim Zz As Double
-            Dim ZL As Double
+            Dim XClear As Double
             Dim KL As Double
             Dim Xbase As Double
             Dim Xpos As Double
@@ -269,29 +269,29 @@ Public Class FormRadius
             Dim Kb As Double = A1 * (1 - CosG) / TanG 'Xk部分の切り込み幅を出すため
             Kd = A1 * (1 - CosG)
             CCn = Ka + Kb
-            ' Yn is the X shift for each unit of Z depth along the chamfer. At 45 deg it is 1.
-            Yn = 1 / TanG
+            ' XPerZ is the X shift for each unit of Z depth along the chamfer. At 45 deg it is 1.
+            XPerZ = 1 / TanG
             ' Kc is the inner X limit at the current Z level. With the example values, Kc = -(5 -
             ' 5 + 1.1716) = -1.1716.
             Kc = -(LengX - Xmen + CCn)
             Zn = 0.0
-            ' Xr is the final Z level. Example: -(1*5 + 0.5858) = -5.5858.
-            Xr = -(TanG * LengX + Kd)
-            ' XL is the X limit used at the final level Xr. Example: -1.1716 + 5 + 0.5858 =
+            ' ZEnd is the final Z level. Example: -(1*5 + 0.5858) = -5.5858.
+            ZEnd = -(TanG * LengX + Kd)
+            ' XL is the X limit used at the final level ZEnd. Example: -1.1716 + 5 + 0.5858 =
             ' 4.4142.
             XL = Kc + LengX + Kb
             Xbase = Xmen
-            ' ZL is the X clearance position: Xmen plus the X escape amount. Every level starts
+            ' XClear is the X clearance position: Xmen plus the X escape amount. Every level starts
             ' there.
-            ZL = Xmen + RapidXplus
+            XClear = Xmen + RapidXplus
             ' The first level is already one Z step below the top. Example: Zn = -1, Kc = -0.1716,
             ' KL = 5.1716.
             Zn = Zn - Zkirikomi
-            Kc = Kc + Yn * Zkirikomi
+            Kc = Kc + XPerZ * Zkirikomi
 
             KL = Xbase - Kc
-            ' LastLevel stays -1 until the final level has been forced to Xr. The next step then
-            ' drops Zn below Xr and ends the loop.
+            ' LastLevel stays -1 until the final level has been forced to ZEnd. The next step then
+            ' drops Zn below ZEnd and ends the loop.
             LastLevel = -1 'ナナメＺ切り込み量出しのため
             sw1.WriteLine("%")
             sw1.WriteLine("(ANY ANGLE CHAMFER RADIUS)")
@@ -320,12 +320,12 @@ Public Class FormRadius
             sw1.WriteLine("M03")
 
 
-            ' The 0.01 tolerance keeps the level at exactly Xr, so rounding in the repeated
+            ' The 0.01 tolerance keeps the level at exactly ZEnd, so rounding in the repeated
             ' subtraction cannot skip it.
-            While Zn + 0.01 >= Xr        'Z切込み深さ
+            While Zn + 0.01 >= ZEnd        'Z切込み深さ
                 ' The remainder keeps each cut height above the nominal level Zn.
                 Zz = Zn + NokosiRyo     '切り込み高さ
-                sw1.WriteLine("G00X" & Format(ZL, "0.000") & "Y" & Format(StartY, "0.000"))
+                sw1.WriteLine("G00X" & Format(XClear, "0.000") & "Y" & Format(StartY, "0.000"))
                 sw1.WriteLine("G00Z" & Format(Zz + 10.0, "0.000"))
                 sw1.WriteLine("G01Z" & Format(Zz, "0.000"))
 
@@ -384,13 +384,13 @@ Public Class FormRadius
                 End If
 
 
-                ' A full step is taken while more than one step remains above Xr. Otherwise the
-                ' last level is set exactly to Xr with limit XL.
-                If LastLevel > 0 Or (Zn - Xr) > Zkirikomi Then
+                ' A full step is taken while more than one step remains above ZEnd. Otherwise the
+                ' last level is set exactly to ZEnd with limit XL.
+                If LastLevel > 0 Or (Zn - ZEnd) > Zkirikomi Then
                     Zn = Zn - Zkirikomi
-                    Kc = Kc + Yn * Zkirikomi
+                    Kc = Kc + XPerZ * Zkirikomi
                 Else
-                    Zn = Xr
+                    Zn = ZEnd
                     Kc = XL
                     LastLevel = 1
                 End If
@@ -404,8 +404,8 @@ Public Class FormRadius
             sw1.Close()
 
 
-            ' The check program reuses Xbase, ZL, Xr, XL and the other values computed above. Kc,
-            ' Zn, KL and LastLevel are reset here because the roughing loop changed them.
+            ' The check program reuses Xbase, XClear, ZEnd, XL and the other values computed above.
+            ' Kc, Zn, KL and LastLevel are reset here because the roughing loop changed them.
             sw1 = New StreamWriter(FilePath2)
 
             ' Unlike the roughing program, this level is cut at Zn = 0 with the top-level limit,
@@ -435,12 +435,12 @@ Public Class FormRadius
             sw1.WriteLine("M03")
 
             Zz = Zn + NokosiRyo     '切り込み高さ
-            sw1.WriteLine("G00X" & Format(ZL, "0.000") & "Y" & Format(StartY, "0.000"))
+            sw1.WriteLine("G00X" & Format(XClear, "0.000") & "Y" & Format(StartY, "0.000"))
             sw1.WriteLine("G00Z" & Format(Zz + 10.0, "0.000"))
             sw1.WriteLine("G01Z" & Format(Zz, "0.000"))
             ' This feeds straight down to full depth plus the remainder, then stops at M01 so the
             ' depth can be inspected.
-            sw1.WriteLine("G01Z" & Format(Xr + NokosiRyo, "0.000"))
+            sw1.WriteLine("G01Z" & Format(ZEnd + NokosiRyo, "0.000"))
 
             ' M03 is issued again after each M01 before motion resumes.
             sw1.WriteLine("M01")
@@ -501,17 +501,17 @@ Public Class FormRadius
             ' This walks the same Z levels as the roughing loop. Each level emits one diagonal G01
             ' in X and Z, which traces the chamfer line instead of cutting passes.
             Zn = Zn - Zkirikomi
-            Kc = Kc + Yn * Zkirikomi
+            Kc = Kc + XPerZ * Zkirikomi
 
-            While Zn + 0.01 >= Xr
+            While Zn + 0.01 >= ZEnd
 
                 Zz = Zn + NokosiRyo
                 sw1.WriteLine("G01X" & Format(Kc, "0.000") & "Z" & Format(Zz, "0.000"))
-                If LastLevel > 0 Or (Zn - Xr) > Zkirikomi Then
+                If LastLevel > 0 Or (Zn - ZEnd) > Zkirikomi Then
                     Zn = Zn - Zkirikomi
-                    Kc = Kc + Yn * Zkirikomi
+                    Kc = Kc + XPerZ * Zkirikomi
                 Else
-                    Zn = Xr
+                    Zn = ZEnd
                     Kc = XL
                     LastLevel = 1
                 End If
