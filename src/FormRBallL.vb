@@ -191,7 +191,7 @@ Public Class FormRBallL
                 End If
             End If
 
-            Dim Xpos, Zpos, Lx, Lz, sinA, cosA, Xr2, Xr3 As Double
+            Dim Xpos, Zpos, sinN, cosN, sinA, cosA, Xr2, Xr3 As Double
             Dim Sheet As Integer
             ' This writer is created only after the overwrite prompt; an existing file at FilePath
             ' is replaced.
@@ -230,16 +230,16 @@ Public Class FormRBallL
 
             'サークルカットの計算
             For Sheet = 1 To Nnx
-                ' Angle-difference identities: Lx = sin(A - AngR) and Lz = cos(A - AngR), where A
-                ' starts at LAng. Each pass turns the ball centre AngR further round the fillet,
+                ' Angle-difference identities: sinN = sin(A - AngR) and cosN = cos(A - AngR), where
+                ' A starts at LAng. Each pass turns the ball centre AngR further round the fillet,
                 ' towards angle zero.
-                Lx = sinA * CosG - cosA * SinG
-                Lz = cosA * CosG + sinA * SinG
+                sinN = sinA * CosG - cosA * SinG
+                cosN = cosA * CosG + sinA * SinG
                 ' X is measured from the fillet centre, shifted back by UpRad.
-                Xpos = Xr3 * Lz - UpRad
+                Xpos = Xr3 * cosN - UpRad
                 ' Subtracting CutR2 moves Z from the ball centre down to its tip. LengZ and DDx
                 ' place the arc below the chamfer depth.
-                Zpos = Xr3 * Lx - LengZ - DDx - CutR2
+                Zpos = Xr3 * sinN - LengZ - DDx - CutR2
                 If way = 1 Then
                     ' In one-way mode every pass starts at StartY. It rapids to 10 mm above the
                     ' cut, feeds down, cuts to EndY and retracts to RapidZ.
@@ -270,8 +270,8 @@ Public Class FormRBallL
                 End If
                 ' The rotated sin and cos become the start angle for the next pass, so these lines
                 ' must stay after both Xpos and Zpos are computed.
-                sinA = Lx
-                cosA = Lz
+                sinA = sinN
+                cosA = cosN
             Next
 
             ' Two-way passes stay down between cuts, so the only retract comes after the loop.
@@ -329,12 +329,12 @@ Public Class FormRBallL
                     sw.WriteLine("G00Z" & Format(Zpos + 10, "0.000"))
                     sw.WriteLine("G01Z" & Format(Zpos, "0.000"))
                 Else
-                    Lx = sinA * CosG - cosA * SinG
-                    Lz = cosA * CosG + sinA * SinG
-                    Xpos = Xr3 * Lz - UpRad
-                    Zpos = Xr3 * Lx - LengZ - DDx - CutR2
-                    sinA = Lx
-                    cosA = Lz
+                    sinN = sinA * CosG - cosA * SinG
+                    cosN = cosA * CosG + sinA * SinG
+                    Xpos = Xr3 * cosN - UpRad
+                    Zpos = Xr3 * sinN - LengZ - DDx - CutR2
+                    sinA = sinN
+                    cosA = cosN
                     sw.WriteLine("G01X" & Format(Xpos, "0.000") & "Z" & Format(Zpos, "0.000"))
                 End If
             Next

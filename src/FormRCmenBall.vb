@@ -222,21 +222,21 @@ Public Class FormRCmenBall
                 End If
             End If
 
-            Dim Xpos, Zpos, tempX, tempY As Double
-            Dim dnt As Double
+            Dim Xpos, Zpos, cosN, sinN As Double
+            Dim sinA As Double
             Dim sw As IO.StreamWriter = New System.IO.StreamWriter(FilePath)
 
             Dim R As Double
             Dim CutRN As Double
             Dim i As Integer
-            Dim n As Double
+            Dim cosA As Double
             Dim YDir As Integer
             ' The ball centre stays one cutter radius plus the remainder away from the arc
             ' surface, so R is the radius of the path the centre follows.
             CutRN = CutterD / 2.0 + NokosiRyo
             R = UpRad + CutRN
-            n = 1.0
-            dnt = 0.0    '  Ｒ取り開始角度
+            cosA = 1.0
+            sinA = 0.0    '  Ｒ取り開始角度
 
             YDir = 1
 
@@ -260,16 +260,16 @@ Public Class FormRCmenBall
             ' and the last lands on 45 degrees.
             For i = 1 To Nnx
 
-                ' Rotates the unit vector (n, dnt) by AngR each pass. Starting from (1, 0), after
-                ' i passes it equals (cos(i*AngR), sin(i*AngR)), so no trig call is needed inside
-                ' the loop.
-                tempX = (n * CosG - (dnt * SinG))
-                tempY = (dnt * CosG + (n * SinG))
+                ' Rotates the unit vector (cosA, sinA) by AngR each pass. Starting from (1, 0),
+                ' after i passes it equals (cos(i*AngR), sin(i*AngR)), so no trig call is needed
+                ' inside the loop.
+                cosN = (cosA * CosG - (sinA * SinG))
+                sinN = (sinA * CosG + (cosA * SinG))
 
                 ' At angle 0 this gives X = -LengX - DDx and Z = NokosiRyo, since R - UpRad -
                 ' CutR2 equals the remainder.
-                Xpos = R * tempY - LengX - DDx
-                Zpos = R * tempX - UpRad - CutR2
+                Xpos = R * sinN - LengX - DDx
+                Zpos = R * cosN - UpRad - CutR2
 
 
                 If (way = 1) Then
@@ -304,8 +304,8 @@ Public Class FormRCmenBall
 
                 ' The rotated vector becomes the start point for the next step, so these updates
                 ' must stay after the coordinates are written.
-                n = tempX
-                dnt = tempY
+                cosA = cosN
+                sinA = sinN
 
             Next
             ' Two-way cutting retracts only once, at the end; one-way retracts after every pass
@@ -343,8 +343,8 @@ Public Class FormRCmenBall
             sw.WriteLine("F" + Format(Feed, "0"))
             sw.WriteLine("M03")
 
-            n = 1.0
-            dnt = 0.0    '  Ｒ取り開始角度
+            cosA = 1.0
+            sinA = 0.0    '  Ｒ取り開始角度
 
             ' Pass 0 runs along Y at angle 0 and X = -LengX, goes back to StartY, and descends
             ' again. Passes 1 to Nnx then trace the arc in X and Z at StartY only, giving a single
@@ -362,13 +362,13 @@ Public Class FormRCmenBall
                     sw.WriteLine("G00Z" + Format(Zpos + 10.0, "0.000"))
                     sw.WriteLine("G01Z" + Format(Zpos, "0.000"))
                 Else
-                    tempX = (n * CosG - (dnt * SinG))
-                    tempY = (dnt * CosG + (n * SinG))
+                    cosN = (cosA * CosG - (sinA * SinG))
+                    sinN = (sinA * CosG + (cosA * SinG))
 
-                    Xpos = R * tempY - LengX - DDx
-                    Zpos = R * tempX - UpRad - CutR2
-                    n = tempX
-                    dnt = tempY
+                    Xpos = R * sinN - LengX - DDx
+                    Zpos = R * cosN - UpRad - CutR2
+                    cosA = cosN
+                    sinA = sinN
                     sw.WriteLine("G01X" + Format(Xpos, "0.000") + "Z" + Format(Zpos, "0.000"))
                 End If
             Next

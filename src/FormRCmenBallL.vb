@@ -191,7 +191,7 @@ Public Class FormRCmenBallL
 
             Dim I As Integer
 
-            Dim XX, ZZ, RRR, Gamma As Double
+            Dim SinN, CosN, RRR, Gamma As Double
             Dim Z3 As Double
             Dim X, Z As Double
             Dim SinB, CosB As Double
@@ -225,13 +225,13 @@ Public Class FormRCmenBallL
             fs.WriteLine("M03")
 
             For I = 1 To Nnx
-                ' Angle-subtraction identities: XX and ZZ are the sine and cosine of the previous
-                ' angle minus AngR. The first pass therefore sits one step below 45°, and the last
-                ' (I = Nnx) lands on 0°, where XX = 0 and ZZ = 1.
-                XX = SinB * CosG - CosB * SinG
-                ZZ = CosB * CosG + SinB * SinG
-                X = Gamma * ZZ - UpRad
-                Z3 = Gamma * XX
+                ' Angle-subtraction identities: SinN and CosN are the sine and cosine of the
+                ' previous angle minus AngR. The first pass therefore sits one step below 45°, and
+                ' the last (I = Nnx) lands on 0°, where SinN = 0 and CosN = 1.
+                SinN = SinB * CosG - CosB * SinG
+                CosN = CosB * CosG + SinB * SinG
+                X = Gamma * CosN - UpRad
+                Z3 = Gamma * SinN
                 ' Only CutR2 is taken off here, not the allowance. Example with radius 5, ball 6,
                 ' allowance 0, chamfer 2 at the last pass: X = 8 - 5 = 3, Z = 0 - 2 - 2.071 - 3 =
                 ' -7.071.
@@ -267,8 +267,8 @@ Public Class FormRCmenBallL
                 ' The rotation is carried forward from the last result instead of being recomputed
                 ' from I. SinB and CosB must hold the previous pass's angle when the loop comes
                 ' round.
-                SinB = XX
-                CosB = ZZ
+                SinB = SinN
+                CosB = CosN
             Next I
 
             ' Two-way passes never retract, so one retract is needed before the return to X0Y0.
@@ -323,14 +323,14 @@ Public Class FormRCmenBallL
                     fs.WriteLine("G00Z" & Format(Z + 10.0, "0.000"))
                     fs.WriteLine("G01Z" & Format(Z, "0.000"))
                 Else
-                    XX = SinB * CosG - CosB * SinG
-                    ZZ = CosB * CosG + SinB * SinG
-                    X = Gamma * ZZ - UpRad
-                    Z3 = Gamma * XX
+                    SinN = SinB * CosG - CosB * SinG
+                    CosN = CosB * CosG + SinB * SinG
+                    X = Gamma * CosN - UpRad
+                    Z3 = Gamma * SinN
                     Z = Z3 - LengZ - DDx - CutR2
 
-                    SinB = XX
-                    CosB = ZZ
+                    SinB = SinN
+                    CosB = CosN
 
                     fs.WriteLine("G01X" & Format(X, "0.000") & "Z" & Format(Z, "0.000"))
                 End If
