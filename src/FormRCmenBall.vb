@@ -200,23 +200,19 @@ Public Class FormRCmenBall
                 ' File Name is already exist.  Over Write? 
 
                 If English Then
-                    Dim dialog As Windows.Forms.DialogResult
                     '確認ダイアログ表示
-                    dialog = MessageBox.Show( _
+                    If MessageBox.Show( _
                         "File Name is already exist.  Over Write? ", _
                         "Confirmation", _
-                        MessageBoxButtons.OKCancel)
-                    If (dialog = Windows.Forms.DialogResult.Cancel) Then
+                        MessageBoxButtons.OKCancel) = Windows.Forms.DialogResult.Cancel Then
                         Exit Sub
                     End If
                 Else
-                    Dim dialog As Windows.Forms.DialogResult
                     '確認ダイアログ表示
-                    dialog = MessageBox.Show( _
+                    If MessageBox.Show( _
                         "ファイル名が既に存在します。上書きしますか？", _
                         "確認", _
-                        MessageBoxButtons.OKCancel)
-                    If (dialog = Windows.Forms.DialogResult.Cancel) Then
+                        MessageBoxButtons.OKCancel) = Windows.Forms.DialogResult.Cancel Then
                         Exit Sub
                     End If
                 End If
@@ -572,10 +568,7 @@ Public Class FormRCmenBall
                 Exit Sub
             End If
 
-            Dim ret As Integer
-
-            ret = ncplot1(FilePath)
-            If ret = 1 Then
+            If ncplot1(FilePath) = 1 Then
                 ' エラーがあるので描画できません。
 
                 If English Then
@@ -608,10 +601,7 @@ Public Class FormRCmenBall
                 Exit Sub
             End If
 
-            Dim ret As Integer
-
-            ret = ncplot1(FilePath2)
-            If ret = 1 Then
+            If ncplot1(FilePath2) = 1 Then
                 ' エラーがあるので描画できません。
 
                 If English Then
@@ -682,10 +672,7 @@ Public Class FormRCmenBall
             ' Set before GetNcTime runs.
             Pmd(3) = RapidZ
 
-            Dim ret As Integer
-
-            ret = GetNcTime(FilePath)
-            If ret = 1 Then
+            If GetNcTime(FilePath) = 1 Then
                 ' エラーがあるので実行できません。
                 If English Then
                     MessageBox.Show("Ther is an Error. and Can't Excecute.", "Confirmation")
